@@ -1,0 +1,53 @@
+Partial Class ucClientScreen
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents btnAdd As Button
+    Friend WithEvents btnRemove As Button
+    Friend WithEvents Label1 As Label
+    Friend WithEvents ImageList1 As ImageList
+    Friend WithEvents txtUser As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents DataGridView1 As DataGridView
+    Friend WithEvents Label4 As Label
+    Friend WithEvents lblMessage As Label
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents lblPentoAdd As Label
+    Friend WithEvents txtPentoAdd As TextBox
+    Friend WithEvents SurveyPanel As Panel
+    Friend WithEvents Button1 As Button
+    Friend WithEvents GroupBox3 As GroupBox
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents lblMessage2 As Label
+    Friend WithEvents tbComputersAvail As TextBox
+    Friend WithEvents tbPercentComplete As TextBox
+    Friend WithEvents tbComputersComplete As TextBox
+    Friend WithEvents Button2 As Button
+    Friend WithEvents Button3 As Button
+    Friend WithEvents tbAutoCheck As TextBox
+    Friend WithEvents Button5 As Button
+    Friend WithEvents Button4 As Button
+    Friend WithEvents LblScanStatus As Label
+    Friend WithEvents dgExceptions As DataGridView
+    Friend WithEvents btnAddException As Button
+    Friend WithEvents DGVEnabled As DataGridViewCheckBoxColumn
+    Friend WithEvents chkAll As CheckBox
+    Friend WithEvents Timer1 As Timer
+    Friend WithEvents LinkLabel1 As LinkLabel
+    Friend WithEvents lblScannedTotal As Label
+    Friend WithEvents PicHelp As PictureBox
+    Friend WithEvents HelpPanelTitle As Panel
+    Friend WithEvents HelpPanelTitleText As RichTextBox
+    Friend WithEvents HelpPanelStats As Panel
+    Friend WithEvents HelpPanelStatsText As RichTextBox
+    Friend WithEvents HelpPanelDGV As Panel
+    Friend WithEvents HelpPanelDGVText As RichTextBox
+    Friend WithEvents HelpPanelSearchSelect As Panel
+    Friend WithEvents HelpPanelSearchSelectText As RichTextBox
+    Friend WithEvents HelpPanelButtons As Panel
+    Friend WithEvents HelpPanelButtonsText As RichTextBox
+    Friend WithEvents PathEnabled As DataGridViewCheckBoxColumn
+    Friend WithEvents ScanTargetLink As LinkLabel
+    Public WithEvents editingTextBox As TextBox
+    Public WithEvents m_MediaConnectWatcher As Management.ManagementEventWatcher
+End Class

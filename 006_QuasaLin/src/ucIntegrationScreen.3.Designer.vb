@@ -1,0 +1,56 @@
+Partial Class ucIntegrationScreen
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents tbIsolateBody As TextBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents tbRestoreNetTitle As TextBox
+    Friend WithEvents Label11 As Label
+    Friend WithEvents tbIsolateTitle As TextBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents PictureBox5 As PictureBox
+    Friend WithEvents TestMsgOffLink As LinkLabel
+    Friend WithEvents TestMsgOnLink As LinkLabel
+    Friend WithEvents PanelMonitorFrequency As Panel
+    Friend WithEvents PanelAlertComms As Panel
+    Friend WithEvents PanelRansomwareSettings As Panel
+    Friend WithEvents PanelIsolateSettings As Panel
+    Friend WithEvents PanelGlobalBlocks As Panel
+    Friend WithEvents LinkMonitorFrequency As LinkLabel
+    Friend WithEvents LinkAlertComms As LinkLabel
+    Friend WithEvents LinkGlobalBlocks As LinkLabel
+    Friend WithEvents LinkRansomwareSettings As LinkLabel
+    Friend WithEvents LinkIsolateSettings As LinkLabel
+    Friend WithEvents PictureBoxStart As PictureBox
+    Friend WithEvents LinkUtilities As LinkLabel
+    Friend WithEvents PanelUtilities As Panel
+    Friend WithEvents GroupBox7 As GroupBox
+    Friend WithEvents TextBox18 As TextBox
+    Friend WithEvents TextBox11 As TextBox
+    Friend WithEvents TextBox15 As TextBox
+    Friend WithEvents TextAdminAlertBottom As TextBox
+    Friend WithEvents TextAdminAlertMid As TextBox
+    Friend WithEvents TextAdminAlertTop As TextBox
+    Friend WithEvents TextBox24 As TextBox
+    Friend WithEvents ComboBoxAdminTemplate As ComboBox
+    Friend WithEvents PanelStart As Panel
+    Friend WithEvents TextBoxStart As TextBox
+    Friend WithEvents PictureBox7 As PictureBox
+    Friend WithEvents PictureBox6 As PictureBox
+    Friend WithEvents Label15 As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents TextBox19 As TextBox
+    Friend WithEvents ClearFailedLogonsLink As LinkLabel
+    Friend WithEvents GetCountLink As LinkLabel
+    Friend WithEvents PanelUsbWall As Panel
+    Friend WithEvents TextBox21 As TextBox
+    Friend WithEvents EnableUsbWallv2 As CheckBox
+    Friend WithEvents TextBox20 As TextBox
+    Friend WithEvents TextBoxFipsPass As TextBox
+    Friend WithEvents TextBoxFipsPassMsg As TextBox
+    Friend WithEvents EnableFipsButton As Button
+    Friend WithEvents MelcMaintCB As CheckBox
+    Friend WithEvents AelfMaintCB As CheckBox
+    Friend WithEvents Button6 As Button
+    Friend WithEvents Button5 As Button
+    Friend WithEvents Button3 As Button
+End Class

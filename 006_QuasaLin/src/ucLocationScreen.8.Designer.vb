@@ -1,0 +1,52 @@
+Partial Class ucLocationScreen
+    Inherits System.Windows.Forms.UserControl
+
+    Friend WithEvents CheckBox29e As CheckBox
+    Friend WithEvents CheckBox29n As CheckBox
+    Friend WithEvents CheckBox29i As CheckBox
+    Friend WithEvents CheckBox29d As CheckBox
+    Friend WithEvents CheckBox29m As CheckBox
+    Friend WithEvents CheckBox29l As CheckBox
+    Friend WithEvents CheckBox29k As CheckBox
+    Friend WithEvents CheckBox29h As CheckBox
+    Friend WithEvents CheckBox29g As CheckBox
+    Friend WithEvents CheckBox29f As CheckBox
+    Friend WithEvents CheckBox29c As CheckBox
+    Friend WithEvents CheckBox29b As CheckBox
+    Friend WithEvents CheckBox29a As CheckBox
+    Friend WithEvents CheckBox30s As CheckBox
+    Friend WithEvents CheckBox30r As CheckBox
+    Friend WithEvents CheckBox30q As CheckBox
+    Friend WithEvents CheckBox30p As CheckBox
+    Friend WithEvents CheckBox30o As CheckBox
+    Friend WithEvents CheckBox30j As CheckBox
+    Friend WithEvents CheckBox30e As CheckBox
+    Friend WithEvents CheckBox30n As CheckBox
+    Friend WithEvents CheckBox30i As CheckBox
+    Friend WithEvents CheckBox30d As CheckBox
+    Friend WithEvents CheckBox30m As CheckBox
+    Friend WithEvents CheckBox30l As CheckBox
+    Friend WithEvents CheckBox30k As CheckBox
+    Friend WithEvents CheckBox30h As CheckBox
+    Friend WithEvents CheckBox30g As CheckBox
+    Friend WithEvents CheckBox30f As CheckBox
+    Friend WithEvents CheckBox30c As CheckBox
+    Friend WithEvents CheckBox30b As CheckBox
+    Friend WithEvents CheckBox30a As CheckBox
+    Friend WithEvents ComboBox1 As ComboBox
+    Friend WithEvents btnDeleteProfile As Button
+    Friend WithEvents btnApplyProfile As Button
+    Friend WithEvents PictureBox11 As PictureBox
+    Friend WithEvents PictureBox2 As PictureBox
+    Friend WithEvents PictureBox1 As PictureBox
+    Friend WithEvents PictureBox17 As PictureBox
+    Friend WithEvents PictureBox16 As PictureBox
+    Friend WithEvents PictureBox15 As PictureBox
+    Friend WithEvents PictureBox14 As PictureBox
+    Friend WithEvents PictureBox13 As PictureBox
+    Friend WithEvents PictureBox12 As PictureBox
+    Friend WithEvents PictureBox32 As PictureBox
+    Friend WithEvents PictureBox31 As PictureBox
+    Friend WithEvents PictureBox30 As PictureBox
+    Friend WithEvents PictureBox29 As PictureBox
+End Class
