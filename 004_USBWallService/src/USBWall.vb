@@ -58,7 +58,7 @@ Public Class USBWall
             m_MediaConnectWatcher.Start()
             Log("Detection Started")
         Catch ex As Exception
-            Log("EXCEPTION: " + ex.Message + vbCrLf + ex.InnerException.Message)
+            Log("EXCEPTION: " + ex.Message + vbCrLf + ex.InnerException?.Message)
             Return
         End Try
     End Sub
@@ -159,7 +159,7 @@ Public Class USBWall
                     End If
             End Select
         Catch ex As Exception
-            Log("Error in Arrived: " & ex.Message & vbCrLf & ex.InnerException.Message)
+            Log("Error in Arrived: " & ex.Message & vbCrLf & ex.InnerException?.Message)
         End Try
     End Sub
 
@@ -189,7 +189,7 @@ Public Class USBWall
             blnAllowAccess = StampIsValid(strDriveLetter)
 
         Catch ex As Exception
-            Log("RunApproveProcess: " & ex.Message & vbCrLf & ex.InnerException.Message)
+            Log("RunApproveProcess: " & ex.Message & vbCrLf & ex.InnerException?.Message)
         End Try
         RunApproveProcess = blnAllowAccess
     End Function
@@ -242,7 +242,7 @@ Public Class USBWall
             End If
 
         Catch ex As Exception
-            Log("EXCEPTION: " + ex.Message + vbCrLf + ex.InnerException.Message)
+            Log("EXCEPTION: " + ex.Message + vbCrLf + ex.InnerException?.Message)
             GetDriveLetterFromDisk = Nothing
             Exit Function
         End Try
@@ -291,7 +291,7 @@ Public Class USBWall
 
             Log("SerialIsApproved: " & strPenSerial & " is approved = " & blnAllowed.ToString)
         Catch ex As Exception
-            Log("EXCEPTION: " + ex.Message + vbCrLf + ex.InnerException.Message)
+            Log("EXCEPTION: " + ex.Message + vbCrLf + ex.InnerException?.Message)
             Return False
         End Try
 
@@ -358,7 +358,7 @@ Public Class USBWall
             End If
 
             Log("TimeDateStamp : " & strPenSerialFromStamp)
-            Dim DCreationTime As Date = My.Computer.FileSystem.GetFileInfo(strPenDrvLtr & "\tw").CreationTime
+            Dim DCreationTime As Date = My.Computer.FileSystem.GetFileInfo(strPenDrvLtr & "\TW").CreationTime
             Dim DateTimeCheck = DCreationTime.ToString("MM/dd HH:mm:ss")
             Log("TimeDateStamp: " & strPenSerialFromStamp.ToString & vbTab & "DateTimeCheck: " & DateTimeCheck)
 
@@ -367,7 +367,7 @@ Public Class USBWall
             End If
 
         Catch ex As Exception
-            Log("Exception in PenIsValid: " & ex.Message & vbCrLf & ex.InnerException.Message)
+            Log("Exception in PenIsValid: " & ex.Message & vbCrLf & ex.InnerException?.Message)
         End Try
         StampIsValid = blnIsValid
     End Function
@@ -388,7 +388,7 @@ Public Class USBWall
             EjectUSB(strPenDrvLtr)
 
         Catch ex As Exception
-            Log("Exception in GetDataFromPenStamp: " & ex.Message & vbCrLf & ex.InnerException.Message)
+            Log("Exception in GetDataFromPenStamp: " & ex.Message & vbCrLf & ex.InnerException?.Message)
         End Try
 
         Return Nothing

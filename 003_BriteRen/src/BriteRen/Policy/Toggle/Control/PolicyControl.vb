@@ -912,8 +912,6 @@ Public Class PolicyControl
             _isDisabled = Nothing
             _supportsTempUndo = Nothing
             _TargetsAllComputers = Nothing
-            MyBase.Dispose(True)
-            Me.Dispose(True)
             ' Take yourself off the Finalization queue 
             ' to prevent finalization code for this object
             ' from executing a second time.

@@ -1,0 +1,47 @@
+''' <summary>
+''' Drives the controls as a user would: answers the modal dialogs that they show (while armed, a
+''' timer on the UI thread finds the first visible form of the type and hands it to the answer)
+''' and raises a control's own event method, so that the handlers joined to it run.
+''' </summary>
+Public Module Dialogs
+    Public Sub Answer(Of T As Form)(answer As Action(Of T), Optional typeName As String = Nothing)
+        Dim tick As New Timer With {.Interval = 50}
+        AddHandler tick.Tick, Sub()
+                                  Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (typeName Is Nothing OrElse x.GetType().Name = typeName))
+                                  If f IsNot Nothing Then
+                                      tick.Stop()
+                                      answer(f)
+                                  End If
+                              End Sub
+        tick.Start()
+    End Sub
+
+    ''' <summary>Presses the button of the open MessageBox whose text is given.</summary>
+    Public Sub AnswerMessageBox(buttonText As String)
+        Answer(Of Form)(Sub(f) f.Controls.OfType(Of Button)().First(Function(b) b.Text = buttonText).PerformClick(), "MessageBoxForm")
+    End Sub
+
+    '''<summary>Clicks a control as the mouse does: OnClick (which toggles a check box) then OnMouseClick.</summary>
+    Public Sub UserClick(target As Control)
+        Raise(target, "OnClick", EventArgs.Empty)
+        Raise(target, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+    End Sub
+
+    Public Function Find(Of T As Control)(parent As Control, name As String) As T
+        Return CType(parent.Controls.Find(name, True).Single(), T)
+    End Function
+
+    ''' <summary>Calls the protected On... method of a control, e.g. OnLinkClicked.</summary>
+    Public Sub Raise(target As Control, method As String, args As EventArgs)
+        target.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(target, {args})
+    End Sub
+
+    ''' <summary>Shows a control on a form, so that it loads and handles its events.</summary>
+    Public Function Host(c As Control) As Form
+        Dim f As New Form With {.Width = 1200, .Height = 900}
+        f.Controls.Add(c)
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+End Module
