@@ -209,7 +209,7 @@ WHERE LocationId = " & strLocationID.ToString & ";"
             ' are skipped.
             Dim arrLocations = strAuthCheck.Replace("mod", "").Split("|"c)
             Dim intComputerId = 0
-            For Each loc In arrLocations
+            For Each loc As String In arrLocations
                 Logevent("Modding location: " & loc.ToString)
                 Dim strLocationId = loc
                 Dim intLocationId As Integer

@@ -40,7 +40,7 @@ Partial Public Class TWInstaller
             FolderExists =
                 RecordExistsInLabTechTableByGuid(
                     tableName:=tableName,
-                    guid:=My.Resources.BriteRen_Plugin_GUID_,
+                    guid:=My.Resources.ThirdWall_Plugin_GUID_,
                     host:=host
                 )
         Catch ex As Exception

@@ -34,14 +34,14 @@ Public Class clsSync : Implements ISync
             Dim sDeleteSQLUV, sDeleteSQLUA As String
 
             Logevent("Sending license data information.")
-            dailyLicenseProc(objHost)
+            TWInstaller.dailyLicenseProc(objHost)
 
             'For Daily license process
             Try
                 ' This check guards only the licence update. If objHost is Nothing, the first
                 ' GetSQL call below throws, and the outer Catch ends the whole run.
                 If objHost IsNot Nothing Then
-                    UpdateMyLicense(objHost)
+                    SerialKeyHelpers.UpdateMyLicense(objHost)
                 Else
                     Logevent("No objHost available for overnight process!")
                 End If
@@ -206,7 +206,7 @@ Public Class clsSync : Implements ISync
 
                     '## fresh methodology (v2.5.4.8 onwards)'
 
-                    Using plop As New TWOvernightProcess.ReportProc3
+                    Using plop As New TWOvernightProcess.ReportProc
                         ' The Using block disposes the report processor once the update
                         ' returns or throws.
                         plop.UpdateLoginReportTable(objHost)
@@ -233,19 +233,19 @@ Public Class clsSync : Implements ISync
             ' A column triggers an update only when it is exactly "1". The mode numbers 1 to 4
             ' follow the order Aelf, Melc, Dera, Eulr.
             If todoAelfTix = "1" Then
-                ImproveTicketMessages(objHost, 1)
+                TWInstaller.ImproveTicketMessages(objHost, 1)
             End If
 
             If todoMelcTix = "1" Then
-                ImproveTicketMessages(objHost, 2)
+                TWInstaller.ImproveTicketMessages(objHost, 2)
             End If
 
             If todoDeraTix = "1" Then
-                ImproveTicketMessages(objHost, 3)
+                TWInstaller.ImproveTicketMessages(objHost, 3)
             End If
 
             If todoEulrTix = "1" Then
-                ImproveTicketMessages(objHost, 4)
+                TWInstaller.ImproveTicketMessages(objHost, 4)
             End If
 
 

@@ -22,7 +22,7 @@ Public Class iPermissions
     ''' repeated key, so a duplicate name stops the remaining entries. Any exception is caught, and
     ''' the entries added before it are still returned.
     ''' </summary>
-    Public Function GetPermissionSet(UserID As Integer, IsSuperAdmin As Boolean, UserClasses As String) As System.Collections.Hashtable Implements IPermissions.GetPermissionSet
+    Public Function GetPermissionSet(UserID As Integer, IsSuperAdmin As Boolean, UserClasses As String) As System.Collections.Hashtable Implements LabTech.Interfaces.IPermissions.GetPermissionSet
         Dim ret As New Hashtable
         If UserID = -9999 Then UserID = -1
 
@@ -76,19 +76,19 @@ Public Class iPermissions
 
     End Function
 
-    Public ReadOnly Property Name As String Implements IPermissions.Name
+    Public ReadOnly Property Name As String Implements LabTech.Interfaces.IPermissions.Name
         Get
             Return "BriteRen Permissions v" & (2).ToString
         End Get
     End Property
 
-    Public Sub Decommision() Implements IPermissions.Decommision
+    Public Sub Decommision() Implements LabTech.Interfaces.IPermissions.Decommision
 
         objHost = Nothing
 
     End Sub
 
-    Public Sub Initialize(Host As IControlCenter) Implements IPermissions.Initialize
+    Public Sub Initialize(Host As IControlCenter) Implements LabTech.Interfaces.IPermissions.Initialize
 
         ' The host must be stored before DoInitialSetup, which hands it to TWInstaller. The
         ' embedded DLL handler is installed before any setup code runs.

@@ -6,7 +6,7 @@ Imports System.Collections
 Module modEmbeddedDLLs
 
     ' Store list of file names of embedded assemblies
-    Public Resources As ArrayList
+    Private Resources As ArrayList
 
     ''' <summary>
     ''' Call before any code touches an embedded dependency; the handler only fires after normal

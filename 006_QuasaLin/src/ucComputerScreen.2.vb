@@ -61,7 +61,7 @@ Partial Public Class ucComputerScreen
                 End If
             End If
             If MyProductType <> "gold" Then
-                If IsRunningAsBriteRenAdmin Then
+                If IsRunningAsThirdWallAdmin Then
                     If MyProductSubscriptionStatus <> "suspended" Then
                         If MyProductSubscriptionStatus <> "revoked" Then
                             PbUpgrade.Visible = False

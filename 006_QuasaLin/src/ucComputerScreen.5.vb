@@ -301,7 +301,7 @@ Partial Public Class ucComputerScreen
             End If
 
             'Check for administrator rights first
-            If IsRunningAsBriteRenAdmin = False Then
+            If IsRunningAsThirdWallAdmin = False Then
                 MessageBox.Show("This user account is not authorized to run the Annhilate button.  Please see your BriteRen Administrator.", "BriteRen Access Violation", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Me.Focus()
                 Exit Sub

@@ -102,7 +102,7 @@ Partial Public Class ucIntegrationScreen
             ' This call is required by the designer.
             InitializeComponent()
 
-            Dim consoleUser As String = Nothing
+            consoleUser = Nothing
 
             ' If GetUser(0) or its Name throws, consoleUser stays Nothing. The admin check is then
             ' skipped, and the controls keep their designer state.

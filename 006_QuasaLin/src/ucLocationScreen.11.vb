@@ -35,7 +35,7 @@ Partial Public Class ucLocationScreen
                     ' breaks only at the first colon, so any later colons stay in the template ID.
                     ' For example, "h5:12" gives code "h5" and template "12".
                     If PolicyControl45.PolicyExtraData1.Contains(":") Then
-                        strScanResult = PolicyControl45.PolicyExtraData1.Split(":", 2)
+                        strScanResult = PolicyControl45.PolicyExtraData1.Split({":"c}, 2)
                         strFirstActionCharOld = strScanResult(0)
                         AssignedAlertTemplateID = strScanResult(1)
                         PolicyControl45.PolicyExtraData2 = AssignedAlertTemplateID
@@ -220,7 +220,7 @@ Partial Public Class ucLocationScreen
                     If Not PolicyControl45.associatedText1 Is Nothing Then
                         Dim strScanResult() As String
                         If PolicyControl45.associatedText1.Contains(":") Then
-                            strScanResult = PolicyControl45.associatedText1.Split(":", 2)
+                            strScanResult = PolicyControl45.associatedText1.Split({":"c}, 2)
                             strFirstActionCharNew = strScanResult(0)
                             AssignedAlertTemplateID = strScanResult(1)
                             PolicyControl45.associatedText2 = AssignedAlertTemplateID

@@ -19,8 +19,8 @@ Partial Public Class ucLocationScreen
     Private IsRunningAsBriteRenAdmin As Boolean = False
     Private IsRunningAsSuperAdmin As Boolean = False
     Private BriteRenRestricted As Boolean = False
-    Private UsingFips As Boolean = False
-    Private KeyI As String = String.Empty
+    Friend UsingFips As Boolean = False
+    Friend KeyI As String = String.Empty
     Private BadKeyLoaded As Boolean = False
     Private myHTMLReport As String = String.Empty
     Private hotButton As Integer = 0

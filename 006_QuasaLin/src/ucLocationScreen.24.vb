@@ -377,7 +377,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Function TW_Encrypt(ByVal input As String) As String
+    Friend Function TW_Encrypt(ByVal input As String) As String
         Dim returnString As String = String.Empty
         Try
             Dim Suffix As String = DecodeAdminNamePassword(input, True)
@@ -430,7 +430,7 @@ Partial Public Class ucLocationScreen
     End Function
 
 
-    Private Function TW_Decrypt(ByVal input As String) As String
+    Friend Function TW_Decrypt(ByVal input As String) As String
         Dim rtn As String
         Try
             input = DecodeAdminNamePassword(input, False)

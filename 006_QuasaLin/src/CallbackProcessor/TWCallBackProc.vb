@@ -209,27 +209,27 @@ Public Class TWCallBackProc
                         Logevent("==Starting Full Uninstall==")
                         ' Second argument as used in this method: 0 for full uninstall, 3 before
                         ' reports, 1 before groups, 2 before dataviews.
-                        TWInstaller.RemoveAllBriteRenComponents(m_host, 0)
+                        TWInstaller.RemoveAllThirdWallComponents(m_host, 0)
                         bolReturn = True
 
                     Case ProcessCommands.Rebuild_Reports
                         Logevent("==Starting Rebuild Reports==")
                         ' Existing components are removed first so each rebuild starts from none.
-                        TWInstaller.RemoveAllBriteRenComponents(m_host, 3)
+                        TWInstaller.RemoveAllThirdWallComponents(m_host, 3)
                         TWInstaller.InitializeReports(m_host)
                         TWInstaller.CreateNewReports(m_host, True)
                         bolReturn = True
 
                     Case ProcessCommands.Rebuild_Groups
                         Logevent("==Starting Rebuild Groups==")
-                        TWInstaller.RemoveAllBriteRenComponents(m_host, 1)
+                        TWInstaller.RemoveAllThirdWallComponents(m_host, 1)
                         TWInstaller.InitializeSearches(m_host)
                         TWInstaller.InitializeGroups(m_host)
                         bolReturn = True
 
                     Case ProcessCommands.Rebuild_DataViews
                         Logevent("==Starting Rebuild Dataviews==")
-                        TWInstaller.RemoveAllBriteRenComponents(m_host, 2)
+                        TWInstaller.RemoveAllThirdWallComponents(m_host, 2)
                         TWInstaller.BuildDataview(m_host)
                         bolReturn = True
 

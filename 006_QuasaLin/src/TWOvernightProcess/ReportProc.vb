@@ -186,7 +186,7 @@ Namespace TWOvernightProcess
                                         LastLockIdVal = ListLockId(UidComputerId & UidDomain & UidUser)
                                     End If
 
-                                    If Not String.IsNullOrEmpty(LastLoginIdVal) AndAlso Not String.IsNullOrEmpty(LastLockIdVal) Then
+                                    If Not String.IsNullOrEmpty(LastLoginIdVal) AndAlso Not String.IsNullOrEmpty(CStr(LastLockIdVal)) Then
 
                                         ' The login id fills both LoginID and LockId on a
                                         ' synthesized logoff.

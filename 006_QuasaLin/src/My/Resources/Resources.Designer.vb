@@ -1424,6 +1424,12 @@ Namespace My.Resources
             End Get
         End Property
         
+        Friend ReadOnly Property TWProcedures() As String
+            Get
+                Return ResourceManager.GetString("TWProcedures", resourceCulture)
+            End Get
+        End Property
+        
         '''<summary>
         '''  Looks up a localized string.
         '''</summary>
