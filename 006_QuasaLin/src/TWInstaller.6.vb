@@ -184,6 +184,7 @@ Partial Public Class TWInstaller
             DropProcedure("TW_InsertTicket", host)
             DropProcedure("TW_SetUsbValues", host)
             DropProcedure("TW_SetUsbPens", host)
+            DropProcedure("TW_SetLogonValues", host)
             'tables
             DropTable("plugin_tw_asnlist", host)
 
