@@ -10,7 +10,7 @@ Partial Public Class ucLocationScreen
     ''' disables the option controls, and then restores settings from saved data, from the on-screen
     ''' summary, or from defaults, in that order of priority.
     ''' </summary>
-    Private Sub OnSwitch_PolicyDetectExcessiveLogons(sender As Object, e As EventArgs)
+    Private Sub OnSwitch_PolicyDetectExcessiveLogons(sender As Object, e As EventArgs) Handles PolicyControl44.CurrentPolicyState
         Try
             ' This block runs only when this policy is switched on while PolicyControl40, the 'Log
             ' All Logon and Logoff Events' prerequisite named in the prompt, is off.
@@ -334,7 +334,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Sub Change_LogonTypes(sender As Object, e As EventArgs)
+    Private Sub Change_LogonTypes(sender As Object, e As EventArgs) Handles CheckBox44d.CheckedChanged
         Try
 
             ' The response text carries CheckBox44d as one trailing space: "run Lockout." becomes
@@ -361,7 +361,7 @@ Partial Public Class ucLocationScreen
     ''' Rebuilds the threshold summary from the bar value and the selected window. With no window
     ''' radio checked, the summary is left unchanged.
     ''' </summary>
-    Private Sub Change_ExcessiveFailedFrequency(sender As Object, e As EventArgs)
+    Private Sub Change_ExcessiveFailedFrequency(sender As Object, e As EventArgs) Handles RadioButton44a.CheckedChanged, RadioButton44b.CheckedChanged, RadioButton44c.CheckedChanged, TrackBar44.ValueChanged
         Try
             If RadioButton44a.Checked = True Then
                 ' This wording must match the " logon failures per " phrase and the "hour", "day"
@@ -387,7 +387,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Sub ExcessiveFailedLogonAction_ChangeA(sender As Object, e As EventArgs)
+    Private Sub ExcessiveFailedLogonAction_ChangeA(sender As Object, e As EventArgs) Handles RadioButton44d.CheckedChanged, RadioButton44e.CheckedChanged
         Try
 
             ' Choosing shutdown or ticket clears every checkbox response; the reverse rule is in
@@ -427,7 +427,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Sub ExcessiveFailedLogonAction_ChangeB(sender As Object, e As EventArgs)
+    Private Sub ExcessiveFailedLogonAction_ChangeB(sender As Object, e As EventArgs) Handles CheckBox44a.CheckedChanged, CheckBox44b.CheckedChanged, CheckBox44c.CheckedChanged
         Try
 
             If CheckBox44a.Checked = True Or CheckBox44b.Checked = True Or CheckBox44c.Checked = True Then
@@ -538,7 +538,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel44a.LinkClicked
         ' On .NET Framework, Process.Start uses shell execution by default, so the address opens
         ' in the default browser.
         Process.Start("http://www.help.example/helppolicy47")

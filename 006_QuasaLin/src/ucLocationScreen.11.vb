@@ -18,7 +18,7 @@ Partial Public Class ucLocationScreen
     ''' code (or the pending one) is decoded into the checkboxes, radio buttons and alert template,
     ''' and a first-time enable needs confirmation. When it is switched off, everything is cleared.
     ''' </summary>
-    Private Sub OnSwitch_PolicyDetectRansomWare(sender As Object, e As EventArgs)
+    Private Sub OnSwitch_PolicyDetectRansomWare(sender As Object, e As EventArgs) Handles PolicyControl45.CurrentPolicyState
         Try
             'This subroutine toggles on and off Third Wall Policy checkboxes
             Dim blnTabCharFound As Boolean = False

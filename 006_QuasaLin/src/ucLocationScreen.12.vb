@@ -1,7 +1,7 @@
 Partial Public Class ucLocationScreen
     Inherits System.Windows.Forms.UserControl
 
-    Private Sub Change_RansomwareDetectionActionA(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Change_RansomwareDetectionActionA(ByVal sender As Object, ByVal e As EventArgs) Handles RadioButton45a.CheckedChanged, RadioButton45b.CheckedChanged
         Try
             ' Nothing is rewritten while policy 45 is off on screen.
             If Not PolicyControl45.PolicyStateOnScreen Then Exit Sub
@@ -54,7 +54,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Sub Change_RansomwareDetectionActionB(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Change_RansomwareDetectionActionB(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox45a.CheckedChanged, CheckBox45b.CheckedChanged, CheckBox45c.CheckedChanged, CheckBox45d.CheckedChanged, CheckBox45e.CheckedChanged, CheckBox45f.CheckedChanged
         Try
             Dim VSSDesired As Boolean = CheckBox45d.Checked
             Dim AVScanDesired As Boolean = CheckBox45e.Checked
@@ -123,7 +123,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub OnSwitch_AppDataPolicy(ByVal sender As Object, ByVal e As EventArgs)
+    Public Sub OnSwitch_AppDataPolicy(ByVal sender As Object, ByVal e As EventArgs) Handles PolicyControl46.CurrentPolicyState
         Try
             ' sender is late-bound, so any sender with a checked member works here.
             If sender.checked Then
@@ -158,7 +158,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Sub Change_AppDataExeBlockCheckbox(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Change_AppDataExeBlockCheckbox(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox46a.CheckedChanged, CheckBox46b.CheckedChanged, CheckBox46c.CheckedChanged
         Try
             ' App-data block options are stored as a code from "1" to "8": 1 is none, 2 is a, 3 is
             ' b, 4 is c, 5 is a+b, 6 is a+c, 7 is b+c and 8 is all three. UpdateAppdataChecks must
@@ -232,7 +232,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Sub OnSwitch_PolicyComplexPasswords(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSwitch_PolicyComplexPasswords(ByVal sender As Object, ByVal e As EventArgs) Handles PolicyControl48.CurrentPolicyState
         If sender.checked Then
             ' The complex-password check applies only while policy 2 is on screen; otherwise
             ' policy 48 may be enabled freely.
@@ -246,7 +246,7 @@ Partial Public Class ucLocationScreen
         End If
     End Sub
 
-    Private Sub OnSwitch_PolicyLogLogonEvents(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSwitch_PolicyLogLogonEvents(ByVal sender As Object, ByVal e As EventArgs) Handles PolicyControl40.CurrentPolicyState
         Try
             CheckBox40a.Visible = sender.checked
             If sender.checked Then
@@ -341,7 +341,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Sub OnSwitch_PolicyEnableLogonReporting(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSwitch_PolicyEnableLogonReporting(ByVal sender As Object, ByVal e As EventArgs) Handles PolicyControl51.CurrentPolicyState
         Try
             If sender.checked Then
                 If PolicyControl51.PolicyExtraData1 = "2" Then CheckBox51a.Checked = True
@@ -372,7 +372,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub OnChange_LogonReportingTypeThree(ByVal sender As Object, ByVal e As EventArgs)
+    Public Sub OnChange_LogonReportingTypeThree(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox51a.CheckedChanged
         Try
             ' "2" means CheckBox51a is ticked and "1" means it is not, matching the
             ' PolicyExtraData1 check in OnSwitch_PolicyEnableLogonReporting.
@@ -386,7 +386,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub OnSwitch_PolicyEnableUsbWall(ByVal sender As Object, ByVal e As EventArgs)
+    Public Sub OnSwitch_PolicyEnableUsbWall(ByVal sender As Object, ByVal e As EventArgs) Handles PolicyControl52.CurrentPolicyState
         Try
             If sender.checked Then
                 ' PolicyExtraData1 values "1" or "2" clear CheckBox52a, and "3" or "4" tick it.

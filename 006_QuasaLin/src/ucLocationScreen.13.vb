@@ -8,7 +8,7 @@ Partial Public Class ucLocationScreen
 	''' both tests in a branch match and the later one wins: checked gives "4", unchecked gives "2".
 	''' Already-converted values such as "3" on check leave it unchanged.
 	''' </summary>
-	Private Sub CheckBox52a_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub CheckBox52a_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox52a.CheckedChanged
 		Try
 			Dim strPolicyValue As String = String.Empty
 			Select Case sender.checked
@@ -46,7 +46,7 @@ Partial Public Class ucLocationScreen
 	''' on-screen text takes precedence over PolicyExtraData1. An unrecognised value leaves both
 	''' target checkboxes as they were.
 	''' </summary>
-	Private Sub OnSwitch_DisableRDP(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub OnSwitch_DisableRDP(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PolicyControl53.CurrentPolicyState
 		Try
 			If sender.checked Then
 				If PolicyControl53.associatedText1 Is Nothing Then
@@ -104,7 +104,7 @@ Partial Public Class ucLocationScreen
 	''' "computers". Clearing both checkboxes also switches the policy off, because a restriction
 	''' with no target has no meaning.
 	''' </summary>
-	Sub OnChange_RDPRestrictionTarget(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Sub OnChange_RDPRestrictionTarget(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox53a.CheckedChanged, CheckBox53b.CheckedChanged
 		Try
 			If False = Me.CheckBox53a.Checked And False = Me.CheckBox53b.Checked Then
 				PolicyControl53.associatedText1 = Nothing
@@ -131,7 +131,7 @@ Partial Public Class ucLocationScreen
 	''' <summary>
 	''' While USB Watch is on, PolicyControl52 is locked unless it already has an on-screen date.
 	''' </summary>
-	Sub OnSwitch_PolicyEnableUsbWatch(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Sub OnSwitch_PolicyEnableUsbWatch(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PolicyControl54.CurrentPolicyState
 		Try
 			If sender.checked Then
 				If PolicyControl52.PolicyDateOnScreen = Nothing Then
@@ -178,7 +178,7 @@ Partial Public Class ucLocationScreen
 		End Try
 	End Sub
 
-	Sub OnSwitch_PolicyEnableTWAPS(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Sub OnSwitch_PolicyEnableTWAPS(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PolicyControl55.CurrentPolicyState
 		Try
 			If sender.checked Then
 				' Each slider is given two different values so that ValueChanged fires at least
@@ -300,7 +300,7 @@ Partial Public Class ucLocationScreen
 		End Try
 	End Sub
 
-	Private Sub OnChange_TWAPSLength(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub OnChange_TWAPSLength(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar55a.ValueChanged
 		Try
 			PolicyControl55.associatedText1 = TrackBar55a.Value.ToString
 			SetSaveButtonCondition1()
@@ -309,7 +309,7 @@ Partial Public Class ucLocationScreen
 		End Try
 	End Sub
 
-	Private Sub OnChange_TWAPSInterval(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub OnChange_TWAPSInterval(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrackBar55b.ValueChanged
 		PolicyControl55.associatedText2 = TrackBar55b.Value.ToString
 		SetSaveButtonCondition1()
 	End Sub
@@ -318,7 +318,7 @@ Partial Public Class ucLocationScreen
 	''' associatedText3 adds 1 for CheckBox55a and 2 for CheckBox55b, for example 3 when both are
 	''' checked and 0 when neither is.
 	''' </summary>
-	Sub OnChange_TWAPS(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox55b.CheckedChanged
+	Sub OnChange_TWAPS(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox55b.CheckedChanged, CheckBox55a.CheckedChanged
 		Try
 			If Not CheckBox55a.Checked Then
 				PolicyControl55.associatedText3 = 0

@@ -522,7 +522,7 @@ Partial Public Class ucLocationScreen
     ''' "Cleared the profile" after each rejection too. Dependency alerts are suppressed while the
     ''' controls are reset and the location data is reloaded.
     ''' </summary>
-    Private Sub BtnClearProfile_Click()
+    Private Sub BtnClearProfile_Click() Handles btnClearProfile.Click
         Try
 
             SupressDependencyAlerts = True

@@ -56,7 +56,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Function
 
-    Private Sub btnSaveProfile_Click(sender As Object, e As EventArgs)
+    Private Sub btnSaveProfile_Click(sender As Object, e As EventArgs) Handles btnSaveProfile.Click
         If writeErrorLogs = True Then
             Logevent(System.Reflection.MethodBase.GetCurrentMethod().ToString & " STARTING")
         End If

@@ -215,7 +215,7 @@ Partial Public Class ucLocationScreen
     ''' The sender is ignored and this panel's own control is always passed on. This method has no
     ''' Handles clause, so it runs only when attached with AddHandler or called directly.
     ''' </summary>
-    Public Sub Policy_UNDO_PolicyControl1(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl1(sender As Object) Handles PolicyControl1.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl1)
         Catch ex As Exception
@@ -224,7 +224,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl2(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl2(sender As Object) Handles PolicyControl2.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl2)
         Catch ex As Exception
@@ -233,7 +233,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl3(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl3(sender As Object) Handles PolicyControl3.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl3)
         Catch ex As Exception
@@ -242,7 +242,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl4(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl4(sender As Object) Handles PolicyControl4.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl4)
         Catch ex As Exception
@@ -251,7 +251,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl5(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl5(sender As Object) Handles PolicyControl5.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl5)
         Catch ex As Exception
@@ -260,7 +260,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl6(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl6(sender As Object) Handles PolicyControl6.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl6)
         Catch ex As Exception
@@ -269,7 +269,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl7(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl7(sender As Object) Handles PolicyControl7.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl7)
         Catch ex As Exception
@@ -278,7 +278,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl8(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl8(sender As Object) Handles PolicyControl8.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl8)
         Catch ex As Exception
@@ -287,7 +287,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl9(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl9(sender As Object) Handles PolicyControl9.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl9)
         Catch ex As Exception
@@ -296,7 +296,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl10(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl10(sender As Object) Handles PolicyControl10.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl10)
         Catch ex As Exception
@@ -305,7 +305,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl11(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl11(sender As Object) Handles PolicyControl11.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl11)
         Catch ex As Exception
@@ -314,7 +314,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl12(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl12(sender As Object) Handles PolicyControl12.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl12)
         Catch ex As Exception
@@ -323,7 +323,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl13(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl13(sender As Object) Handles PolicyControl13.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl13)
         Catch ex As Exception
@@ -363,7 +363,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl17(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl17(sender As Object) Handles PolicyControl17.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl17)
         Catch ex As Exception
@@ -372,7 +372,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl18(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl18(sender As Object) Handles PolicyControl18.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl18)
         Catch ex As Exception
@@ -381,7 +381,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl19(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl19(sender As Object) Handles PolicyControl19.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl19)
         Catch ex As Exception
@@ -390,7 +390,7 @@ Partial Public Class ucLocationScreen
             phoneHome.PhoneErrorHome(objHost, "ucLocationScreen." + MethodBase.GetCurrentMethod().ToString(), ex.Message.ToString())
         End Try
     End Sub
-    Public Sub Policy_UNDO_PolicyControl20(sender As Object)
+    Public Sub Policy_UNDO_PolicyControl20(sender As Object) Handles PolicyControl20.UndoButtonPressed
         Try
             PromptLocationUndo(PolicyControl20)
         Catch ex As Exception

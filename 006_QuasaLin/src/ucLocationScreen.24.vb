@@ -39,7 +39,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl28(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl28(ByVal sender As System.Object) Handles PolicyControl28.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl28)
@@ -73,7 +73,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl31(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl31(ByVal sender As System.Object) Handles PolicyControl31.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl31)
@@ -84,7 +84,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl32(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl32(ByVal sender As System.Object) Handles PolicyControl32.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl32)
@@ -95,7 +95,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl33(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl33(ByVal sender As System.Object) Handles PolicyControl33.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl33)
@@ -106,7 +106,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl34(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl34(ByVal sender As System.Object) Handles PolicyControl34.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl34)
@@ -117,7 +117,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl35(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl35(ByVal sender As System.Object) Handles PolicyControl35.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl35)
@@ -128,7 +128,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl36(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl36(ByVal sender As System.Object) Handles PolicyControl36.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl36)
@@ -139,7 +139,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl37(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl37(ByVal sender As System.Object) Handles PolicyControl37.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl37)
@@ -150,7 +150,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl38(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl38(ByVal sender As System.Object) Handles PolicyControl38.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl38)
@@ -161,7 +161,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl39(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl39(ByVal sender As System.Object) Handles PolicyControl39.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl39)
@@ -173,7 +173,7 @@ Partial Public Class ucLocationScreen
     End Sub
 
 
-    Public Sub Policy_UNDO_PolicyControl40(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl40(ByVal sender As System.Object) Handles PolicyControl40.UndoButtonPressed
         Try
             If PolicyControl40.HasDependents Then
                 SupressDependencyAlerts = True
@@ -200,7 +200,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl42(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl42(ByVal sender As System.Object) Handles PolicyControl42.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl42)
@@ -211,7 +211,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl43(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl43(ByVal sender As System.Object) Handles PolicyControl43.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl43)
@@ -222,7 +222,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl44(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl44(ByVal sender As System.Object) Handles PolicyControl44.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl44)
@@ -234,7 +234,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl45(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl45(ByVal sender As System.Object) Handles PolicyControl45.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl45)
@@ -245,7 +245,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl46(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl46(ByVal sender As System.Object) Handles PolicyControl46.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl46)
@@ -256,7 +256,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl47(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl47(ByVal sender As System.Object) Handles PolicyControl47.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl47)
@@ -267,7 +267,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl48(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl48(ByVal sender As System.Object) Handles PolicyControl48.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl48)
@@ -278,7 +278,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl49(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl49(ByVal sender As System.Object) Handles PolicyControl49.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl49)
@@ -289,7 +289,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl50(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl50(ByVal sender As System.Object) Handles PolicyControl50.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl50)
@@ -300,7 +300,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl51(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl51(ByVal sender As System.Object) Handles PolicyControl51.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl51)
@@ -312,7 +312,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl52(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl52(ByVal sender As System.Object) Handles PolicyControl52.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl52)
@@ -323,7 +323,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl53(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl53(ByVal sender As System.Object) Handles PolicyControl53.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl53)
@@ -335,7 +335,7 @@ Partial Public Class ucLocationScreen
     End Sub
 
 
-    Public Sub Policy_UNDO_PolicyControl54(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl54(ByVal sender As System.Object) Handles PolicyControl54.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl54)
@@ -346,7 +346,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub Policy_UNDO_PolicyControl55(ByVal sender As System.Object)
+    Public Sub Policy_UNDO_PolicyControl55(ByVal sender As System.Object) Handles PolicyControl55.UndoButtonPressed
         Try
 
             PromptLocationUndo(PolicyControl55)
@@ -357,7 +357,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Sub PicHelp_Click(sender As Object, e As EventArgs)
+    Private Sub PicHelp_Click(sender As Object, e As EventArgs) Handles PicHelp.Click
         Try
 
             For Each frm As Form In Application.OpenForms

@@ -277,7 +277,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub LeftPanelMouseEnter(sender As Object, e As EventArgs) Handles Button8.MouseEnter, Button7.MouseEnter, Button6.MouseEnter, Button5.MouseEnter, Button4.MouseEnter, Button3.MouseEnter, Button2.MouseEnter, Button1.MouseEnter
+    Public Sub LeftPanelMouseEnter(sender As Object, e As EventArgs) Handles Button8.MouseEnter, Button7.MouseEnter, Button6.MouseEnter, Button5.MouseEnter, Button4.MouseEnter, Button3.MouseEnter, Button2.MouseEnter, Button1.MouseEnter, Button9.MouseEnter, Button10.MouseEnter
         Try
             ' hotButton holds the hash code of the selected navigation button. A value of 0 means
             ' nothing has been selected yet.
@@ -295,7 +295,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub LeftPanelMouseLeave(sender As Object, e As EventArgs) Handles Button8.MouseLeave, Button7.MouseLeave, Button6.MouseLeave, Button5.MouseLeave, Button4.MouseLeave, Button3.MouseLeave, Button2.MouseLeave, Button1.MouseLeave
+    Public Sub LeftPanelMouseLeave(sender As Object, e As EventArgs) Handles Button8.MouseLeave, Button7.MouseLeave, Button6.MouseLeave, Button5.MouseLeave, Button4.MouseLeave, Button3.MouseLeave, Button2.MouseLeave, Button1.MouseLeave, Button9.MouseLeave, Button10.MouseLeave
         Try
             ' On leave, the selected button keeps its pale green highlight and all others return
             ' to the default grey.
@@ -311,7 +311,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub PanelMouseClick(sender As Object, e As EventArgs) Handles Button8.MouseClick, Button7.MouseClick, Button6.MouseClick, Button5.MouseClick, Button4.MouseClick, Button3.MouseClick, Button2.MouseClick, Button1.MouseClick
+    Public Sub PanelMouseClick(sender As Object, e As EventArgs) Handles Button8.MouseClick, Button7.MouseClick, Button6.MouseClick, Button5.MouseClick, Button4.MouseClick, Button3.MouseClick, Button2.MouseClick, Button1.MouseClick, Button9.MouseClick, Button10.MouseClick
         Try
             ' On the first click nothing is highlighted yet, so the reset is skipped.
             If hotButton <> 0 Then

@@ -15,7 +15,7 @@ Partial Public Class ucLocationScreen
     ''' firewall files, pushing settings and logging. Any early Exit Sub leaves the saved config
     ''' unchanged.
     ''' </summary>
-    Private Sub btnSave_Click() 'Save button pressing
+    Private Sub btnSave_Click() Handles btnSave.Click 'Save button pressing
         Try
             If writeErrorLogs Then
                 Logevent(System.Reflection.MethodBase.GetCurrentMethod().ToString + " STARTING")

@@ -250,7 +250,7 @@ Partial Public Class ucLocationScreen
 
     End Sub
 
-    Public Sub SetSaveRadio(sender As Object, e As EventArgs)
+    Public Sub SetSaveRadio(sender As Object, e As EventArgs) Handles AvOverride0.CheckedChanged, AvOverride1.CheckedChanged, AvOverride2.CheckedChanged, AvOverride3.CheckedChanged, AvOverride4.CheckedChanged
         Try
             ' sender.text is late-bound, so the sender must expose a Text member. The button stays
             ' white when the picked option matches the one loaded, or when inherit is picked and
@@ -321,7 +321,7 @@ Partial Public Class ucLocationScreen
 
 #Region "Admin name and password"
     '<--------------------------------------  Set Local Admin Name ------------------------------------------------>
-    Public Sub OnSwitch_PolicyAdminRename(sender As Object, e As EventArgs)
+    Public Sub OnSwitch_PolicyAdminRename(sender As Object, e As EventArgs) Handles PolicyControl1.CurrentPolicyState
         Try
             ' The visible mirror checkboxes drive CheckBox1a. If both are visible, CheckBox55a
             ' wins because it is applied last.
@@ -403,7 +403,7 @@ Partial Public Class ucLocationScreen
         End Try
 
     End Sub
-    Public Sub OnChange_AdminName(sender As Object, e As EventArgs)
+    Public Sub OnChange_AdminName(sender As Object, e As EventArgs) Handles TextBox1.TextChanged, CheckBox1a.CheckedChanged, CheckBox1b.CheckedChanged
         Try
             Dim PermString As String = "0:"
             Dim CheckString As Boolean = False
@@ -457,7 +457,7 @@ Partial Public Class ucLocationScreen
         End Try
 
     End Sub
-    Public Sub OnSwitch_PolicySetAdminPassword(sender As Object, e As EventArgs)
+    Public Sub OnSwitch_PolicySetAdminPassword(sender As Object, e As EventArgs) Handles PolicyControl2.CurrentPolicyState
         Try
             If CheckBox1a.Visible And CheckBox1a.Checked Then CheckBox2a.Checked = True
             If sender.checked Then
@@ -568,7 +568,7 @@ Partial Public Class ucLocationScreen
 
     '<--------------------------------------  Set Local Admin Password ------------------------------------------------>
 
-    Public Sub OnMouseOver_AdminPass(sender As Object, e As EventArgs)
+    Public Sub OnMouseOver_AdminPass(sender As Object, e As EventArgs) Handles TextBox2.MouseEnter
         Try
             ' Assigning "" to a Char yields the null character, which makes the TextBox show the
             ' password in plain text while the mouse is over it.
@@ -581,7 +581,7 @@ Partial Public Class ucLocationScreen
 
     End Sub
 
-    Public Sub OnMouseOut_AdminPass(sender As Object, e As EventArgs)
+    Public Sub OnMouseOut_AdminPass(sender As Object, e As EventArgs) Handles TextBox2.MouseLeave
         Try
             TextBox2.PasswordChar = "*"
         Catch ex As Exception

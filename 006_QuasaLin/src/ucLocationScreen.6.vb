@@ -8,7 +8,7 @@ Partial Public Class ucLocationScreen
 
 #Region "P1 Admin Password"
 
-    Public Sub OnChange_AdminPassword(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox2b.CheckedChanged
+    Public Sub OnChange_AdminPassword(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBox2b.CheckedChanged, CheckBox2a.CheckedChanged, TextBox2.TextChanged
         Try
 
 
@@ -131,7 +131,7 @@ Partial Public Class ucLocationScreen
 
 #Region "P2 Disable Admin Account"
 
-    Public Sub OnSwitch_PolicyDisableAdminAccount(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnSwitch_PolicyDisableAdminAccount(ByVal sender As Object, ByVal e As System.EventArgs) Handles PolicyControl3.CurrentPolicyState
         Try
 
             ' Switching on disables controls 1, 2 and 55 only where no policy date is on screen.
@@ -170,7 +170,7 @@ Partial Public Class ucLocationScreen
 
 #Region "P4 Minimum Password Length"
 
-    Public Sub OnSwitch_PolicySetMinPassLength(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnSwitch_PolicySetMinPassLength(ByVal sender As Object, ByVal e As System.EventArgs) Handles PolicyControl4.CurrentPolicyState
         Try
 
 
@@ -235,7 +235,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub OnChange_MinPassLength(ByVal sender As Object, ByVal e As EventArgs)
+    Public Sub OnChange_MinPassLength(ByVal sender As Object, ByVal e As EventArgs) Handles TrackBar4.ValueChanged
         Try
 
             PolicyControl4.associatedText1 = TrackBar4.Value.ToString
@@ -254,7 +254,7 @@ Partial Public Class ucLocationScreen
 
 #Region "P5 Maximum Password Age"
 
-    Public Sub OnSwitch_PolicySetMaxPassAge(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnSwitch_PolicySetMaxPassAge(ByVal sender As Object, ByVal e As System.EventArgs) Handles PolicyControl5.CurrentPolicyState
         Try
 
 
@@ -292,7 +292,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Sub OnChange_MaxPassAge(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnChange_MaxPassAge(ByVal sender As Object, ByVal e As EventArgs) Handles TrackBar5.ValueChanged
         Try
 
 
@@ -311,7 +311,7 @@ Partial Public Class ucLocationScreen
 
 #Region "P6 Activate Screen saver"
 
-    Public Sub OnSwitch_PolicyScreensaver(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnSwitch_PolicyScreensaver(ByVal sender As Object, ByVal e As System.EventArgs) Handles PolicyControl6.CurrentPolicyState
         Try
 
 
@@ -348,7 +348,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Sub OnChange_ScreensaverTimeout(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnChange_ScreensaverTimeout(ByVal sender As Object, ByVal e As EventArgs) Handles TrackBar6.ValueChanged
 
         ' Unlike its neighbours, this handler has no Try, so an exception reaches the caller.
         PolicyControl6.associatedText1 = TrackBar6.Value.ToString
@@ -359,7 +359,7 @@ Partial Public Class ucLocationScreen
 
 #Region "Policy 7 RLAT"
     '  sample value 11011010 - reg edit ENABLED, winRun ENABLED, cmd DISABLED. PS ENABLED, etc.
-    Public Sub OnSwitch_PolicyRLAT(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnSwitch_PolicyRLAT(ByVal sender As Object, ByVal e As System.EventArgs) Handles PolicyControl7.CurrentPolicyState
         Try
 
 
@@ -420,7 +420,7 @@ Partial Public Class ucLocationScreen
     End Sub
 
 
-    Public Sub OnChange_PolicyRLAT(ByVal sender As Object, ByVal e As EventArgs)
+    Public Sub OnChange_PolicyRLAT(ByVal sender As Object, ByVal e As EventArgs) Handles CheckBoxRegEdit.CheckedChanged, CheckBoxWinRun.CheckedChanged, CheckBoxCMD.CheckedChanged, CheckBoxPS.CheckedChanged, CheckBoxMMC.CheckedChanged, CheckBoxRunAs.CheckedChanged, CheckBoxTaskMgr.CheckedChanged, CheckBoxCtrlPanel.CheckedChanged, CheckBoxExceptAdminRlat.CheckedChanged
 
         Try
 
@@ -572,7 +572,7 @@ Partial Public Class ucLocationScreen
     ' 2 - Notify me only ... do no dim
     ' 3 - Notify me only ... default
     ' 4 - Always notify
-    Public Sub OnSwitch_PolicyUAC(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnSwitch_PolicyUAC(ByVal sender As Object, ByVal e As System.EventArgs) Handles PolicyControl8.CurrentPolicyState
         Try
 
             ' The trackbar follows the switch in both branches.
@@ -606,7 +606,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Sub OnChange_TrackBarUACl(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnChange_TrackBarUACl(ByVal sender As Object, ByVal e As EventArgs) Handles TrackBarUAC.ValueChanged
         Try
 
 
@@ -646,7 +646,7 @@ Partial Public Class ucLocationScreen
 #End Region
 
 #Region "Policy 10 Disable MSI"
-    Public Sub OnSwitch_PolicyDisableMSI(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnSwitch_PolicyDisableMSI(ByVal sender As Object, ByVal e As System.EventArgs) Handles PolicyControl10.CurrentPolicyState
         Try
 
             If sender.checked Then

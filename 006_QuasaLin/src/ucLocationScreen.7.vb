@@ -4,7 +4,7 @@ Imports BriteRen.Policy.Toggle.Control
 Partial Public Class ucLocationScreen
     Inherits System.Windows.Forms.UserControl
 
-    Sub OnChange_MSIRestrictionType(ByVal sender As Object, ByVal e As System.EventArgs)
+    Sub OnChange_MSIRestrictionType(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton10a.CheckedChanged, RadioButton10b.CheckedChanged
         Try
             ' If neither button is checked, the text is left unchanged.
             If RadioButton10a.Checked Then
@@ -23,7 +23,7 @@ Partial Public Class ucLocationScreen
             serialKeyHandler.PhoneErrorHome(objHost, "ucLocationScreen." + System.Reflection.MethodInfo.GetCurrentMethod.ToString, ex.Message.ToString)
         End Try
     End Sub
-    Private Sub OnSwitch_PolicyEnableSvrFirewall(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnSwitch_PolicyEnableSvrFirewall(ByVal sender As Object, ByVal e As EventArgs) Handles PolicyControl11.CurrentPolicyState
         Try
             If sender.checked Then         'This should be enabled.
                 ' A Nothing associatedText1 means nothing unsaved is on screen, so the display is
@@ -73,7 +73,7 @@ Partial Public Class ucLocationScreen
             serialKeyHandler.PhoneErrorHome(objHost, "ucLocationScreen." + System.Reflection.MethodInfo.GetCurrentMethod.ToString, ex.Message.ToString)
         End Try
     End Sub
-    Public Sub OnChange_EnableSvrFirewallConfig(sender As System.Object, e As System.EventArgs)
+    Public Sub OnChange_EnableSvrFirewallConfig(sender As System.Object, e As System.EventArgs) Handles CheckBox11.CheckedChanged
         Try
             If CheckBox11.Checked Then
                 ' Any dialog result other than Cancel is accepted. Only the file name is
@@ -104,7 +104,7 @@ Partial Public Class ucLocationScreen
             serialKeyHandler.PhoneErrorHome(objHost, "ucLocationScreen." + System.Reflection.MethodInfo.GetCurrentMethod.ToString, ex.Message.ToString)
         End Try
     End Sub
-    Public Sub OnSwitch_PolicyDisableKeylogger(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnSwitch_PolicyDisableKeylogger(ByVal sender As Object, ByVal e As System.EventArgs) Handles PolicyControl13.CurrentPolicyState
         Try
             ' The prompt appears only when the policy is switched on and is not already on in the
             ' database. Any answer but Yes switches it back off.
@@ -165,7 +165,7 @@ Partial Public Class ucLocationScreen
             serialKeyHandler.PhoneErrorHome(objHost, "ucLocationScreen." + System.Reflection.MethodInfo.GetCurrentMethod.ToString, ex.Message.ToString)
         End Try
     End Sub
-    Public Sub OnChange_SmartScreenSetting(sender As Object, e As System.EventArgs)
+    Public Sub OnChange_SmartScreenSetting(sender As Object, e As System.EventArgs) Handles RadioButton14a.CheckedChanged, RadioButton14b.CheckedChanged
         Try
             If RadioButton14a.Checked Then
                 PolicyControl14.associatedText1 = "warned"
@@ -181,7 +181,7 @@ Partial Public Class ucLocationScreen
             serialKeyHandler.PhoneErrorHome(objHost, "ucLocationScreen." + System.Reflection.MethodInfo.GetCurrentMethod.ToString, ex.Message.ToString)
         End Try
     End Sub
-    Public Sub OnSwitch_PolicyDisablWinAccounts(ByVal sender As Object, e As EventArgs)
+    Public Sub OnSwitch_PolicyDisablWinAccounts(ByVal sender As Object, e As EventArgs) Handles PolicyControl20.CurrentPolicyState
         Try
             ' The prompt appears only when the policy is switched on and is not already on in the
             ' database. Any answer but Yes switches it back off before anything is saved.
@@ -333,7 +333,7 @@ Partial Public Class ucLocationScreen
             serialKeyHandler.PhoneErrorHome(objHost, "ucLocationScreen." + System.Reflection.MethodInfo.GetCurrentMethod.ToString, ex.Message.ToString)
         End Try
     End Sub
-    Public Sub OnChange_PolicyCloud(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnChange_PolicyCloud(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox25a.CheckedChanged, CheckBox25b.CheckedChanged, CheckBox25c.CheckedChanged, CheckBox25d.CheckedChanged, CheckBox25e.CheckedChanged, CheckBox25f.CheckedChanged, CheckBox25g.CheckedChanged, CheckBox25h.CheckedChanged
         Try
             ' The on-screen value is rebuilt from all eight boxes on every change, not just from
             ' the one that raised the event.

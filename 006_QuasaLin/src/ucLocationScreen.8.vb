@@ -155,7 +155,7 @@ Partial Public Class ucLocationScreen
     ''' radio being unchecked and the one being checked, so this can run twice per change. It always
     ''' rebuilds from the current state, so that is harmless.
     ''' </summary>
-    Private Sub FreeSpaceDeleteControlsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateTimePicker26.ValueChanged, RadioButton26a.CheckedChanged, RadioButton26b.CheckedChanged, RadioButton26c.CheckedChanged
+    Private Sub FreeSpaceDeleteControlsChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateTimePicker26.ValueChanged, RadioButton26a.CheckedChanged, RadioButton26b.CheckedChanged, RadioButton26c.CheckedChanged, CheckBox26a.CheckedChanged
         Try
             Dim TimeToUse As String = DateTimePicker26.Text
 
@@ -229,7 +229,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub OnChange_PolicyWebMail(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox29a.CheckedChanged, CheckBox29b.CheckedChanged, CheckBox29c.CheckedChanged, CheckBox29e.CheckedChanged, CheckBox29f.CheckedChanged, CheckBox29h.CheckedChanged, CheckBox29i.CheckedChanged, CheckBox29k.CheckedChanged, CheckBox29l.CheckedChanged, CheckBox29m.CheckedChanged, CheckBox29n.CheckedChanged
+    Public Sub OnChange_PolicyWebMail(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox29a.CheckedChanged, CheckBox29b.CheckedChanged, CheckBox29c.CheckedChanged, CheckBox29e.CheckedChanged, CheckBox29f.CheckedChanged, CheckBox29h.CheckedChanged, CheckBox29i.CheckedChanged, CheckBox29k.CheckedChanged, CheckBox29l.CheckedChanged, CheckBox29m.CheckedChanged, CheckBox29n.CheckedChanged, CheckBox29j.CheckedChanged, CheckBox29o.CheckedChanged
         Try
             PolicyControl29.associatedText1 = getCurrentWebMailValue()
             SetSaveButtonCondition1()

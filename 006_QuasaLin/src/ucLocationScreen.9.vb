@@ -206,7 +206,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Private Sub OnSwitch_PolicyEnableWksFirewall(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnSwitch_PolicyEnableWksFirewall(ByVal sender As Object, ByVal e As System.EventArgs) Handles PolicyControl31.CurrentPolicyState
         Try
             ' sender is late-bound through Checked. A sender without a Checked property throws
             ' into the Catch.
@@ -252,7 +252,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub OnChange_EnableWksFirewallConfig(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnChange_EnableWksFirewallConfig(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox31.CheckedChanged
         Try
             If CheckBox31.Checked = True Then
                 If OpenFileDialog31.ShowDialog() <> DialogResult.Cancel Then
@@ -285,7 +285,7 @@ Partial Public Class ucLocationScreen
 
     End Sub
 
-    Public Sub OnSwitch_PolicyLogonMessage(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnSwitch_PolicyLogonMessage(ByVal sender As Object, ByVal e As System.EventArgs) Handles PolicyControl37.CurrentPolicyState
         Try
             If sender.checked = True Then
                 If PolicyControl37.PolicyExtraData1 IsNot Nothing Then
@@ -357,7 +357,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Function
 
-    Public Sub OnChange_PolicyLogonMessage(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnChange_PolicyLogonMessage(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox37a.TextChanged, TextBox37b.TextChanged
         Try
             If TextBox37a.Text IsNot Nothing And TextBox37b.Text IsNot Nothing Then
                 ' Because reading splits at the first "||", a title that contains "||" does not
@@ -373,7 +373,7 @@ Partial Public Class ucLocationScreen
         End Try
     End Sub
 
-    Public Sub OnChange_MonitorEventLogClearing(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnChange_MonitorEventLogClearing(ByVal sender As Object, ByVal e As System.EventArgs) Handles PolicyControl42.CurrentPolicyState
         Try
             CheckBox42a.Visible = sender.checked
             If sender.checked = True Then
@@ -412,7 +412,7 @@ Partial Public Class ucLocationScreen
         SetSaveButtonCondition1()
     End Sub
 
-    Public Sub OnChange_PolicyAlertOnUnencryptedDisk(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub OnChange_PolicyAlertOnUnencryptedDisk(ByVal sender As Object, ByVal e As System.EventArgs) Handles PolicyControl43.CurrentPolicyState
         Try
             If sender.checked = True Then
                 If PolicyControl43.PolicyExtraData1 IsNot Nothing Then
@@ -475,7 +475,7 @@ Partial Public Class ucLocationScreen
     ''' neither gives "3", and only 43a gives "4". OnChange_PolicyAlertOnUnencryptedDisk decodes the
     ''' same table, so both must change together.
     ''' </summary>
-    Private Sub CheckBox43_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox43_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckBox43a.CheckedChanged, CheckBox43b.CheckedChanged
         Try
             If CheckBox43a.Checked = True Then
                 If CheckBox43b.Checked = True Then

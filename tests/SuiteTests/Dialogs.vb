@@ -37,7 +37,7 @@ Public Module Dialogs
     End Sub
 
     ''' <summary>Shows a control on a form, so that it loads and handles its events.</summary>
-    Public Function Host(c As Control) As Form
+    Public Function ShowOnForm(c As Control) As Form
         Dim f As New Form With {.Width = 1200, .Height = 900}
         f.Controls.Add(c)
         f.Show()

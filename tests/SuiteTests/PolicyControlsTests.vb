@@ -5,7 +5,7 @@ Public Class PolicyControlsTests
     <Fact>
     Public Sub PolicySwitchRaisesCurrentPolicyStateAndUndoRaisesUndoButtonPressed()
         Dim pc As New PolicyControl With {.PolicyDisplayName = "USB Wall", .PolicyDateOnDB = "12/01/2026"}
-        Using f = Host(pc)
+        Using f = ShowOnForm(pc)
             Dim states As New List(Of Boolean)
             AddHandler pc.CurrentPolicyState, Sub(sender, e) states.Add(CType(sender, CheckBox).Checked)
             UserClick(Find(Of CheckBox)(pc, "CheckBox1"))
@@ -27,7 +27,7 @@ Public Class PolicyControlsTests
     <Fact>
     Public Sub ComputerExceptionRaisesUndoActionEventWithPromptChoice()
         Dim cpe As New ComputerPolicyException With {.textboxpolicyName = "USB Wall", .PolicyDateOnDb = "12/01/2026"}
-        Using f = Host(cpe)
+        Using f = ShowOnForm(cpe)
             Dim values As New List(Of Integer)
             AddHandler cpe.UndoActionEvent, Sub(v) values.Add(v)
             Dim switch = Find(Of CheckBox)(cpe, "CheckBoxSwitch")
