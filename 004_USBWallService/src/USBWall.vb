@@ -330,7 +330,7 @@ Public Class USBWall
 
         Try
             Dim key(31) As Byte
-            Dim temp = HashMD5.ComputeHash(ASCIIEncoding.ASCII.GetBytes("YOUR_DECRYPTION_KEY"))
+            Dim temp = HashMD5.ComputeHash(ASCIIEncoding.ASCII.GetBytes("YOUR_ENCRYPTION_KEY_HERE"))
             Array.Copy(temp, 0, key, 0, 16)
             Array.Copy(temp, 0, key, 15, 16)
             DESP.Key = key

@@ -156,7 +156,7 @@ Public Class LogonWatcher2
             ' Enumerable.Union throws on a Nothing argument. If the logon scan failed and returned
             ' Nothing, the run ends in the catch below and the stored run time is not advanced.
             AllEvents = ScanEventLogForUnexpectedShutdown(StartQueryTime).ToList.Union(ListLogonData).ToList
-            Dim FullListReturn = From s In AllEvents Order By s.LogonDataDate Select s
+            Dim FullListReturn = From s In AllEvents Order By s.EventDate Select s
 
             ' Assigning 1 to a String gives "1". When there are no events to send, the stored run
             ' time still advances.

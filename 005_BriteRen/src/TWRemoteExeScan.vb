@@ -79,7 +79,7 @@ Public Class TWRemoteExeScan
                 Logevent("ServiceHost is nothing - won't work")
             End If
 
-            BriteRenPolicy.GetAndSendAppdataSurvey(serviceHost, parameters)
+            ThirdWallPolicy.GetAndSendAppdataSurvey(serviceHost, parameters)
             Logevent("---===I RAN COMPILE SURVEY RESULTS v3===---")
 
         Catch ex As Exception

@@ -383,7 +383,7 @@ Partial Public Class ucLocationScreen
             Dim Suffix As String = DecodeAdminNamePassword(input, True)
             input = DecodeAdminNamePassword(input, False)
             If UsingFips Then
-                returnString = Suffix.ToString & FipsEncrypt(input.ToString, KeyI.ToString)
+                returnString = Suffix & FipsEncrypt(input.ToString, KeyI.ToString)
             Else
                 Dim AES As New System.Security.Cryptography.RijndaelManaged
                 Dim Hash_AES As New System.Security.Cryptography.MD5CryptoServiceProvider
@@ -401,7 +401,7 @@ Partial Public Class ucLocationScreen
                 Dim Buffer As Byte() = System.Text.ASCIIEncoding.ASCII.GetBytes(input)
 
                 encrypted = Convert.ToBase64String(Encryptor.TransformFinalBlock(Buffer, 0, Buffer.Length))
-                returnString = Suffix.ToString & encrypted.ToString
+                returnString = Suffix & encrypted.ToString
             End If
         Catch ex As Exception
             Logevent(System.Reflection.MethodBase.GetCurrentMethod.ToString & " threw exception: " & ex.GetBaseException.ToString & "- " & ex.Message)

@@ -1,45 +1,36 @@
 Imports System.IO
-Imports System.Security.Cryptography
 Imports Microsoft.Win32
 Imports USBWallService
 
 Public Class USBWallTests
-    ''' <summary>The pen stamp cipher that the agent decrypts (USBWall.TW_Decrypt).</summary>
-    Private Shared Function Encrypt(text As String) As String
-        Dim key(31) As Byte
-        Dim hash = MD5.Create().ComputeHash(System.Text.Encoding.ASCII.GetBytes("YOUR_DECRYPTION_KEY"))
-        Array.Copy(hash, 0, key, 0, 16)
-        Array.Copy(hash, 0, key, 15, 16)
-        Dim aes As New RijndaelManaged With {.Key = key, .Mode = CipherMode.ECB}
-        Dim data = System.Text.Encoding.ASCII.GetBytes(text)
-        Return Convert.ToBase64String(aes.CreateEncryptor().TransformFinalBlock(data, 0, data.Length))
-    End Function
+    ''' <summary>The pen stamp cipher of the client screen, where pens are authorised.</summary>
+    Private Shared ReadOnly Cipher As New QuasaLin.ucClientScreen(0, Nothing)
 
-    Private Shared Function StampPen(serial As String) As String
+    ''' <summary>A folder standing in for a pen's drive, with the stamp file TW ("serial^creation time", encrypted).</summary>
+    Private Shared Function StampPen(serial As String, ByRef line As String) As String
         Dim drive = Path.Combine(Path.GetTempPath(), "pen" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(drive)
         Dim stampFile = drive & "/TW"
-        Dim stamp As String
         Do ' the stamp holds the file's own creation time, so write again if a second passed
             File.Delete(stampFile)
             File.WriteAllText(stampFile, "")
-            stamp = File.GetCreationTime(stampFile).ToString("MM/dd HH:mm:ss")
-            File.WriteAllText(stampFile, Encrypt(serial & "^" & stamp) & vbCrLf)
-        Loop Until File.GetCreationTime(stampFile).ToString("MM/dd HH:mm:ss") = stamp
+            line = serial & "^" & File.GetCreationTime(stampFile).ToString("MM/dd HH:mm:ss")
+            File.WriteAllText(stampFile, Cipher.TW_Encrypt(line, String.Empty) & vbCrLf)
+        Loop Until File.GetCreationTime(stampFile).ToString("MM/dd HH:mm:ss") = line.Split("^"c)(1)
         Return drive
     End Function
 
     <Fact>
-    Public Sub ApprovesOnlyAStampedPenInTheRegistryPenList()
-        Dim approved = StampPen("PEN-APPROVED")
-        Dim other = StampPen("PEN-OTHER")
-        Dim approvedLine = "PEN-APPROVED^" & File.GetCreationTime(approved & "/TW").ToString("MM/dd HH:mm:ss")
-        Using store = Registry.LocalMachine.CreateSubKey("SOFTWARE\LabTech\Plugins\ThirdWall\store")
-            store.SetValue("XMLUsbPens", "<NewDataSet><Table><Pen>" & Encrypt(approvedLine) & "</Pen></Table></NewDataSet>")
-        End Using
+    Public Sub ApprovesOnlyAStampedPenInThePenListThatTheAgentStores()
+        Dim approvedLine As String = Nothing, otherLine As String = Nothing
+        Dim approved = StampPen("PEN-APPROVED", approvedLine)
+        Dim other = StampPen("PEN-OTHER", otherLine)
+        Registry.LocalMachine.CreateSubKey("Software\LabTech\Plugins\ThirdWall\store").Dispose()
+        Dim config As New BriteRen.clsConfig
+        config.ProcessConfigData("<NewDataSet><Table><twnEnableUsbWall>1</twnEnableUsbWall></Table><Table1><ScInfo>Nothing</ScInfo></Table1>" &
+                                 "<Table2><Badware>Nothing</Badware></Table2><Table3><Pens>" & Cipher.TW_Encrypt(approvedLine, String.Empty) & "</Pens></Table3></NewDataSet>")
         Dim wall As New USBWall
         Assert.True(wall.RunApproveProcess(approvedLine, approved))
-        Dim otherLine = "PEN-OTHER^" & File.GetCreationTime(other & "/TW").ToString("MM/dd HH:mm:ss")
         Assert.False(wall.RunApproveProcess(otherLine, other))
     End Sub
 End Class

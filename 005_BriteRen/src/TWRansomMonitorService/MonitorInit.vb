@@ -20,7 +20,7 @@ Namespace TWRansomMonitorService
         Private Shared ReadOnly _lock As Object = New Object()
         Protected Property IsSingleInstance As Boolean = True
         Private Shared aspHost As IServiceHost4
-        Private Shared BriteRenRegistryKeyPath As String = "Software\LabTech\Plugins\BriteRen\store"
+        Private Shared BriteRenRegistryKeyPath As String = "Software\LabTech\Plugins\ThirdWall\store"
         Private Shared ServiceStartUpTime As String = String.Empty
         Private Shared IsFirstRunAfterNewUpdate As Boolean = False
         Private Shared MonitorTextReturn As String = String.Empty
