@@ -23,7 +23,7 @@ Public Class HostServices
     Public Shared Function DefaultConnectionString() As String
         Dim setting = Environment.GetEnvironmentVariable("RMMHOST_DB")
         If String.IsNullOrEmpty(setting) Then setting = "Server=localhost;User ID=rmm;Password=rmm;Database=labtech"
-        Return setting & ";AllowUserVariables=True;AllowZeroDateTime=True;ConvertZeroDateTime=True"
+        Return setting & ";AllowUserVariables=True;AllowZeroDateTime=True;ConvertZeroDateTime=True;TreatTinyAsBoolean=False"
     End Function
 
     Private Function Open() As MySqlConnection

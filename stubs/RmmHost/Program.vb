@@ -1,6 +1,6 @@
 ' Stand-in for the RMM host program: starts its roles with the plug-ins given on the command line.
 '   RmmHost controlcenter [--client N] [--location N] [--computer N]   the Control Center window
-'   RmmHost server [--prefix https://+:443/LabTech/]                   the web side (callbacks) and the licence server
+'   RmmHost server [--prefix https://+:443/]                           the web side (callbacks, web service) and the licence server
 '   RmmHost sync                                                        the nightly job (ISync, ISync2)
 '   RmmHost agent --computer N                                          an agent fetching its configuration
 '   RmmHost agent --computer N --command N [--parameters P]             an agent running a service command
@@ -33,9 +33,9 @@ Public Module Program
                 For Each p In host.Plugins.All(Of ICallbackProcessor)()
                     p.Initialize(host)
                 Next
-                Using callbacks As New CallbackServer(host, Arg(args, "--prefix", "https://+:443/LabTech/")),
+                Using web As New HostWebServer(host, Arg(args, "--prefix", "https://+:443/")),
                       licence As New LicenceServer(Arg(args, "--licence", "http://localhost:8087/twls/"))
-                    callbacks.Start()
+                    web.Start()
                     licence.Start()
                     Console.WriteLine("serving; Ctrl+C stops")
                     Threading.Thread.Sleep(Threading.Timeout.Infinite)

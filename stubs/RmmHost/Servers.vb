@@ -1,6 +1,7 @@
 ' Stand-ins for the RMM host's web side and for the licence server, on this machine:
-' CallbackServer serves /LabTech/callback.aspx to the loaded ICallbackProcessor2 with that PluginID;
-' LicenceServer answers every licence request with a refusal.
+' HostWebServer serves /LabTech/callback.aspx to the loaded ICallbackProcessor2 with that PluginID,
+' and the web service /Labtech/ControlCenter.asmx (SOAP: GetValue, Execute, CommandExecute run their
+' SQL on the host's database for a user of its users table); LicenceServer refuses every request.
 Imports System.Net
 Imports System.Web
 
@@ -26,6 +27,7 @@ Public MustInherit Class SmallServer
                 Dim body As String = Answer(ctx.Request, status)
                 Dim bytes = Text.Encoding.UTF8.GetBytes(If(body, String.Empty))
                 ctx.Response.StatusCode = status
+                If body IsNot Nothing AndAlso body.StartsWith("<?xml") Then ctx.Response.ContentType = "text/xml; charset=utf-8"
                 ctx.Response.OutputStream.Write(bytes, 0, bytes.Length)
                 ctx.Response.Close()
             Catch ex As Exception
@@ -42,17 +44,18 @@ Public MustInherit Class SmallServer
     End Sub
 End Class
 
-Public Class CallbackServer
+Public Class HostWebServer
     Inherits SmallServer
     Private ReadOnly host As HostServices
 
-    ''' <summary>prefix e.g. https://+:443/LabTech/ (the screens call https://config.RedirHostName/LabTech/callback.aspx).</summary>
+    ''' <summary>prefix e.g. https://+:443/ (the screens call https://config.RedirHostName/LabTech/callback.aspx).</summary>
     Public Sub New(host As HostServices, prefix As String)
         MyBase.New(prefix)
         Me.host = host
     End Sub
 
     Protected Overrides Function Answer(request As HttpListenerRequest, ByRef status As Integer) As String
+        If request.Url.AbsolutePath.EndsWith("/ControlCenter.asmx", StringComparison.OrdinalIgnoreCase) Then Return WebService(request, status)
         If Not request.Url.AbsolutePath.EndsWith("/callback.aspx", StringComparison.OrdinalIgnoreCase) Then
             status = 404
             Return String.Empty
@@ -68,6 +71,53 @@ Public Class CallbackServer
         Using writer As New IO.StringWriter
             Return processor.ProcessCallbackData2(request.QueryString("PluginData"), httpRequest, New HttpResponse(writer), host)
         End Using
+    End Function
+End Class
+
+Partial Public Class HostWebServer
+    Private Const Tempuri As String = "http://tempuri.org/"
+
+    Private Function WebService(request As HttpListenerRequest, ByRef status As Integer) As String
+        Dim envelope As New Xml.XmlDocument
+        envelope.Load(request.InputStream)
+        Dim call_ = envelope.GetElementsByTagName("Body", "http://schemas.xmlsoap.org/soap/envelope/")(0).FirstChild
+        Dim args = call_.ChildNodes.Cast(Of Xml.XmlNode)().ToDictionary(Function(n) n.LocalName, Function(n) n.InnerText)
+        Dim result As String = Nothing
+        Try
+            Using conn As New MySqlConnector.MySqlConnection(host.ConnectionString)
+                conn.Open()
+                Using login As New MySqlConnector.MySqlCommand("SELECT COUNT(*) FROM users WHERE Name = @u AND Password = @p;", conn)
+                    login.Parameters.AddWithValue("@u", args("userName"))
+                    login.Parameters.AddWithValue("@p", args("password"))
+                    If Convert.ToInt32(login.ExecuteScalar()) = 0 Then Throw New UnauthorizedAccessException("Unknown user or wrong password.")
+                End Using
+                Using cmd As New MySqlConnector.MySqlCommand(args("sql"), conn)
+                    Select Case call_.LocalName
+                        Case "GetValue"
+                            Try
+                                Dim value = cmd.ExecuteScalar()
+                                result = If(value Is Nothing OrElse TypeOf value Is DBNull, args("defaultValue"), Convert.ToString(value, System.Globalization.CultureInfo.InvariantCulture))
+                            Catch ex As MySqlConnector.MySqlException
+                                result = args("defaultValue")
+                            End Try
+                        Case "Execute"
+                            result = cmd.ExecuteNonQuery().ToString()
+                        Case "CommandExecute"
+                            cmd.Parameters.AddWithValue(args("parameterName"), Convert.FromBase64String(args("data")))
+                            cmd.ExecuteNonQuery()
+                        Case Else
+                            Throw New NotSupportedException(call_.LocalName)
+                    End Select
+                End Using
+            End Using
+        Catch ex As Exception
+            status = 500
+            Return "<?xml version=""1.0"" encoding=""utf-8""?><soap:Envelope xmlns:soap=""http://schemas.xmlsoap.org/soap/envelope/""><soap:Body><soap:Fault>" &
+                "<faultcode>soap:Server</faultcode><faultstring>" & System.Security.SecurityElement.Escape(ex.Message) & "</faultstring></soap:Fault></soap:Body></soap:Envelope>"
+        End Try
+        Dim resultElement = If(result Is Nothing, String.Empty, "<" & call_.LocalName & "Result>" & System.Security.SecurityElement.Escape(result) & "</" & call_.LocalName & "Result>")
+        Return "<?xml version=""1.0"" encoding=""utf-8""?><soap:Envelope xmlns:soap=""http://schemas.xmlsoap.org/soap/envelope/""><soap:Body>" &
+            "<" & call_.LocalName & "Response xmlns=""" & Tempuri & """>" & resultElement & "</" & call_.LocalName & "Response></soap:Body></soap:Envelope>"
     End Function
 End Class
 

@@ -9,7 +9,7 @@ Public Class HostRoleTests
         processor.Initialize(host)
         host.Plugins.Instances.Add(processor)
         SvrOps.Rekey(host)
-        Using server As New CallbackServer(host, "https://+:443/LabTech/")
+        Using server As New HostWebServer(host, "https://+:443/")
             server.Start()
             Globals.HostServerAddress = host.GetSQL("SELECT RedirHostName FROM config;")
             Dim command As String
