@@ -28,6 +28,7 @@ Public Module Program
         Select Case If(args.Length > 0, args(0), String.Empty)
             Case "controlcenter"
                 Application.EnableVisualStyles()
+                AddHandler Application.ThreadException, Sub(sender, e) host.LogMessage("Unhandled in the console: " & e.Exception.Message)
                 Application.Run(New ControlCenterForm(host, CInt(Arg(args, "--client", "0")), CInt(Arg(args, "--location", "0")), CInt(Arg(args, "--computer", "0"))))
             Case "server"
                 For Each p In host.Plugins.All(Of ICallbackProcessor)()

@@ -18,7 +18,9 @@ Public Module Dialogs
 
     ''' <summary>Presses the button of the open MessageBox whose text is given.</summary>
     Public Sub AnswerMessageBox(buttonText As String)
-        Answer(Of Form)(Sub(f) f.Controls.OfType(Of Button)().First(Function(b) b.Text = buttonText).PerformClick(), "MessageBoxForm")
+        Answer(Of Form)(Sub(f)
+                            f.Controls.OfType(Of Button)().First(Function(b) b.Text = buttonText).PerformClick()
+                        End Sub, "MessageBoxForm")
     End Sub
 
     '''<summary>Clicks a control as the mouse does: OnClick (which toggles a check box) then OnMouseClick.</summary>
@@ -36,11 +38,20 @@ Public Module Dialogs
         target.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(target, {args})
     End Sub
 
-    ''' <summary>Shows a control on a form, so that it loads and handles its events.</summary>
+    Private ReadOnly LogUiException As Threading.ThreadExceptionEventHandler = Sub(sender, e) Console.WriteLine("UI exception: " & e.Exception.Message)
+
+    ''' <summary>
+    ''' Shows a control on a form, so that it loads and handles its events. As the host's console does,
+    ''' an exception that escapes an event handler is logged, not shown (under Mono the exception
+    ''' switches' calls to user32 throw on every load).
+    ''' </summary>
     Public Function ShowOnForm(c As Control) As Form
+        RemoveHandler Application.ThreadException, LogUiException
+        AddHandler Application.ThreadException, LogUiException
         Dim f As New Form With {.Width = 1200, .Height = 900}
-        f.Controls.Add(c)
         f.Show()
+        Application.DoEvents()
+        f.Controls.Add(c)
         Application.DoEvents()
         Return f
     End Function
