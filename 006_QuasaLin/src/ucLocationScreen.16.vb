@@ -403,13 +403,13 @@ Partial Public Class ucLocationScreen
 
             ' The password checks below test the twtLocalAdministratorNewName value, and "0" is
             ' treated as no password throughout.
-            Dim ConfigLastSeenAdminAccountPW As String = xmlDocConfigLastSeen.SelectSingleNode(String.Format("//NewDataSet/Table/twtLocalAdministratorNewName", Nothing)).InnerText
-            Dim ConfigLastSeenMinimumPwLength As String = xmlDocConfigLastSeen.SelectSingleNode(String.Format("//NewDataSet/Table/twnEnableMinimumPasswordLength", Nothing)).InnerText
+            Dim ConfigLastSeenAdminAccountPW As String = xmlDocConfigLastSeen.SelectSingleNode(String.Format("//NewDataSet/Table/twtLocalAdministratorNewName")).InnerText
+            Dim ConfigLastSeenMinimumPwLength As String = xmlDocConfigLastSeen.SelectSingleNode(String.Format("//NewDataSet/Table/twnEnableMinimumPasswordLength")).InnerText
 
             Dim xmlDocProfile As System.Xml.XmlDocument = New System.Xml.XmlDocument
             xmlDocProfile.LoadXml(profileConfig)
-            Dim ProfileAdminAccountPW As String = xmlDocProfile.SelectSingleNode(String.Format("//NewDataSet/Table/twtLocalAdministratorNewName", Nothing)).InnerText
-            Dim ProfileMinimumPwLength As String = xmlDocProfile.SelectSingleNode(String.Format("//NewDataSet/Table/twnEnableMinimumPasswordLength", Nothing)).InnerText
+            Dim ProfileAdminAccountPW As String = xmlDocProfile.SelectSingleNode(String.Format("//NewDataSet/Table/twtLocalAdministratorNewName")).InnerText
+            Dim ProfileMinimumPwLength As String = xmlDocProfile.SelectSingleNode(String.Format("//NewDataSet/Table/twnEnableMinimumPasswordLength")).InnerText
 
 
             ' Only the profile's value goes through TW_Decrypt, and only when it is not the "0"

@@ -41,11 +41,11 @@ Partial Public Class ucLocationScreen
                 ' Backslashes are doubled and single quotes are doubled so the name stays one
                 ' literal inside the quoted SQL string below.
                 Dim safeUser As String = consoleUser.Replace("\", "\\").Replace("'", "''")
-                Dim SQLCheckAdmin1 As String = "SELECT NAME FROM users WHERE NAME = '" & safeUser & "' AND FIND_IN_SET((SELECT ClassID FROM userclasses WHERE NAME = 'BriteRen Admin'), clientid) > 0;"
+                Dim SQLCheckAdmin1 As String = "SELECT NAME FROM users WHERE NAME = '" & safeUser & "' AND FIND_IN_SET((SELECT ClassID FROM userclasses WHERE NAME = 'Third Wall Admin'), clientid) > 0;"
                 Dim TWLoggedOn As String = objHost.GetSQL(String.Format(SQLCheckAdmin1))
                 Dim SQLCheckAdmin2 As String = "SELECT NAME FROM users WHERE NAME = '" & safeUser & "' AND FIND_IN_SET((SELECT ClassID FROM userclasses WHERE NAME = 'Super Admin'), clientid) > 0;"
                 Dim SALoggedOn As String = objHost.GetSQL(String.Format(SQLCheckAdmin2))
-                Dim SQLCheckAdmin3 As String = "Select NAME FROM users WHERE NAME = '" & safeUser & "' AND FIND_IN_SET((SELECT ClassID FROM userclasses WHERE NAME = 'BriteRen Restricted'), clientid) > 0;"
+                Dim SQLCheckAdmin3 As String = "Select NAME FROM users WHERE NAME = '" & safeUser & "' AND FIND_IN_SET((SELECT ClassID FROM userclasses WHERE NAME = 'Third Wall Restricted'), clientid) > 0;"
                 Dim TWRLoggedOn As String = objHost.GetSQL(String.Format(SQLCheckAdmin3))
 
                 ' Each query returns the NAME column only when the user's clientid list contains

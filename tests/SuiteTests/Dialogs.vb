@@ -4,10 +4,10 @@
 ''' and raises a control's own event method, so that the handlers joined to it run.
 ''' </summary>
 Public Module Dialogs
-    Public Sub Answer(Of T As Form)(answer As Action(Of T), Optional typeName As String = Nothing)
+    Public Sub Answer(Of T As Form)(answer As Action(Of T), Optional match As Func(Of T, Boolean) = Nothing)
         Dim tick As New Timer With {.Interval = 50}
         AddHandler tick.Tick, Sub()
-                                  Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (typeName Is Nothing OrElse x.GetType().Name = typeName))
+                                  Dim f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso (match Is Nothing OrElse match(x)))
                                   If f IsNot Nothing Then
                                       tick.Stop()
                                       answer(f)
@@ -20,7 +20,7 @@ Public Module Dialogs
     Public Sub AnswerMessageBox(buttonText As String)
         Answer(Of Form)(Sub(f)
                             f.Controls.OfType(Of Button)().First(Function(b) b.Text = buttonText).PerformClick()
-                        End Sub, "MessageBoxForm")
+                        End Sub, Function(x) x.GetType().Name = "MessageBoxForm")
     End Sub
 
     '''<summary>Clicks a control as the mouse does: OnClick (which toggles a check box) then OnMouseClick.</summary>
@@ -28,6 +28,19 @@ Public Module Dialogs
         Raise(target, "OnClick", EventArgs.Empty)
         Raise(target, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
     End Sub
+
+    '''<summary>Until disposed, presses the button of every message box (and VB input box) that opens.</summary>
+    Public Function KeepAnswering(buttonText As String) As IDisposable
+        Dim tick As New Timer With {.Interval = 50}
+        AddHandler tick.Tick, Sub()
+                                  For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name <> "Form").ToList()
+                                      Dim b = f.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text.Replace("&", "") = buttonText)
+                                      If b IsNot Nothing Then b.PerformClick()
+                                  Next
+                              End Sub
+        tick.Start()
+        Return tick
+    End Function
 
     Public Function Find(Of T As Control)(parent As Control, name As String) As T
         Return CType(parent.Controls.Find(name, True).Single(), T)

@@ -46,4 +46,46 @@ Public Class LocationScreenTests
         Assert.Equal("1", host.GetSQL("SELECT twnDisableUPnP FROM plugin_tw_locationvalues WHERE LocationId = 2;"))
         Assert.NotEqual("-9999", host.GetSQL("SELECT EventDate FROM plugin_tw_datevalues WHERE LocationId = 2 AND EventTarget = 16;"))
     End Sub
+
+    <Fact>
+    Public Sub UndoingAPolicyClearsItAndQueuesTheUndoToTheLocationsComputers()
+        Dim host = HostDatabase.Installed()
+        host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableGuestAcct>1</field></Table>', 2); CALL TW_SetDateValues('<Table><field name=EventTarget>twnDisableGuestAcct</field></Table>', 2, 0);")
+        Dim screen = OpenLocation(host, 2)
+        Using f = ShowOnForm(screen), answers = KeepAnswering("OK")
+            Answer(Of UndoPrompt)(Sub(p) Find(Of Button)(p, "Button3").PerformClick())
+            Dim guest = AllControls(screen).OfType(Of PolicyControl)().Single(Function(p) p.PolicyDBTableName = "twnDisableGuestAcct")
+            Dim link = Find(Of LinkLabel)(guest, "UndoButton")
+            Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+        End Using
+        Assert.Equal("0", host.GetSQL("SELECT twnDisableGuestAcct FROM plugin_tw_locationvalues WHERE LocationId = 2;"))
+        Assert.Equal("0", host.GetSQL("SELECT COUNT(*) FROM plugin_tw_datevalues WHERE LocationId = 2;"))
+        Assert.Equal("2", host.GetSQL("SELECT COUNT(*) FROM commands WHERE Command = 1062 AND Parameters = '0,51';"))
+    End Sub
+
+    <Fact>
+    Public Sub AProfileSavedFromOneLocationIsAppliedToAnother()
+        Dim host = HostDatabase.Installed()
+        host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableRdp>1</field></Table>', 2); CALL TW_SetDateValues('<Table><field name=EventTarget>twnDisableRdp</field></Table>', 2, 0);")
+        Dim office = OpenLocation(host, 2)
+        Using f = ShowOnForm(office), answers = KeepAnswering("OK")
+            Answer(Of Form)(Sub(box)
+                                box.Controls.OfType(Of TextBox)().First().Text = "Office"
+                                box.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                            End Sub,
+                            Function(box) box.Controls.OfType(Of Label)().Any(Function(l) l.Text.StartsWith("To save")))
+            Find(Of Button)(office, "btnSaveProfile").PerformClick()
+        End Using
+        Assert.Equal("1", host.GetSQL("SELECT COUNT(*) FROM plugin_tw_profiles WHERE ProfileName = 'Office';"))
+
+        Dim branch = OpenLocation(host, 3)
+        Using f = ShowOnForm(branch), answers = KeepAnswering("OK")
+            Dim profiles = Find(Of ComboBox)(branch, "ComboBox1")
+            profiles.SelectedItem = "Office"
+            Raise(profiles, "OnSelectionChangeCommitted", EventArgs.Empty)
+            Answer(Of ProfilePrompt)(Sub(p) p.ButtonApply.PerformClick())
+            Find(Of Button)(branch, "btnApplyProfile").PerformClick()
+        End Using
+        Assert.Equal("1", host.GetSQL("SELECT twnDisableRdp FROM plugin_tw_locationvalues WHERE LocationId = 3;"))
+    End Sub
 End Class
