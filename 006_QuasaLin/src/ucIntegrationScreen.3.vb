@@ -219,33 +219,45 @@ Partial Public Class ucIntegrationScreen
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Checks a path typed for the AppData exception lists (global and client), and says why a path is refused.
+    ''' </summary>
+    Friend Shared Function AppDataExceptionPathIsValid(ByVal TempText As String, ByVal ListTitle As String) As Boolean
+        ' The prefix check is case-insensitive and needs at least one character after the
+        ' prefix, so a bare "%AppData%" is refused.
+        If (TempText.Length > 9 AndAlso TempText.ToLower.Substring(0, 9) = "%appdata%") OrElse
+                (TempText.Length > 14 AndAlso TempText.ToLower.Substring(0, 14) = "%localappdata%") Then
+            ' Both '%' and '*' are counted. A valid prefix supplies exactly two '%', so any
+            ' further '%' or '*' makes the count differ from 2. For example,
+            ' "%AppData%\Tool\run.exe" counts 2, while "%AppData%\*\run.exe" counts 3 and is
+            ' discarded.
+            Dim WildcardCount As Integer = 0
+            For Each element As Char In TempText
+                If element = "%" Then
+                    WildcardCount += 1
+                End If
+                If element = "*" Then
+                    WildcardCount += 1
+                End If
+            Next
+
+            If Not WildcardCount = 2 Then
+                MessageBox.Show("The filepath may not include any wildcards other then '%AppData% or %LocalAppData%'.  Entry discarded.", ListTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Return False
+            End If
+
+            Return True
+        ElseIf TempText <> Nothing Then
+            MessageBox.Show("The filepath must begin with '%AppData% or %LocalAppData%'.  Entry discarded.", ListTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+        Return False
+    End Function
+
     Private Sub btnAddExceptionExe_Click(sender As Object, e As EventArgs) Handles btnAddExceptionExe.Click
         Try
             Dim TempText As String = InputBox("Enter the full path to the exception." & vbCrLf & "Path must begin with '%AppData% or %LocalAppData%'.", "Modify Global Exe Exeption List")
 
-            ' The prefix check is case-insensitive and needs at least one character after the
-            ' prefix, so a bare "%AppData%" is refused.
-            If (TempText.Length > 9 AndAlso TempText.ToLower.Substring(0, 9) = "%appdata%") OrElse
-                    (TempText.Length > 14 AndAlso TempText.ToLower.Substring(0, 14) = "%localappdata%") Then
-                ' Both '%' and '*' are counted. A valid prefix supplies exactly two '%', so any
-                ' further '%' or '*' makes the count differ from 2. For example,
-                ' "%AppData%\Tool\run.exe" counts 2, while "%AppData%\*\run.exe" counts 3 and is
-                ' discarded.
-                Dim WildcardCount As Integer = 0
-                For Each element As Char In TempText
-                    If element = "%" Then
-                        WildcardCount += 1
-                    End If
-                    If element = "*" Then
-                        WildcardCount += 1
-                    End If
-                Next
-
-                If Not WildcardCount = 2 Then
-                    MessageBox.Show("The filepath may not include any wildcards other then '%AppData% or %LocalAppData%'.  Entry discarded.", "Modify Global Exe Exception List", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    Exit Sub
-                End If
-
+            If AppDataExceptionPathIsValid(TempText, "Modify Global Exe Exception List") Then
                 ' The list is read back from the table rather than appended locally, so the view
                 ' shows the table after duplicates are removed.
                 AddItemToExeExceptionList(TempText.ToString)
@@ -259,8 +271,6 @@ Partial Public Class ucIntegrationScreen
                 End If
                 HowToApplyChangesPopupShown = True
 
-            ElseIf TempText <> Nothing Then
-                MessageBox.Show("The filepath must begin with '%AppData% or %LocalAppData%'.  Entry discarded.", "Modify Global Exe Exception List", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         Catch ex As Exception
             Logevent(MethodInfo.GetCurrentMethod.ToString & " threw exception: " & ex.GetBaseException.ToString & "- " & ex.Message)

@@ -18,7 +18,7 @@ Public Class HostDatabase
         host.ConnectionString = HostServices.DefaultConnectionString()
         host.SetSQL(File.ReadAllText(Path.Combine(root, "stubs/RmmHost/HostSchema.sql")))
         host.SetSQL("INSERT INTO clients (Name) VALUES ('Acme');
-            INSERT INTO locations (ClientID, Name) VALUES (1, 'HQ'), (1, 'Branch');
+            INSERT INTO locations (LocationID, ClientID, Name) VALUES (2, 1, 'HQ'), (3, 1, 'Branch');
             INSERT INTO computers (ClientID, LocationID, Name, OS) VALUES (1, 2, 'PC1', 'Microsoft Windows 10 Pro'), (1, 2, 'PC2', 'Microsoft Windows 11 Pro'), (1, 3, 'PC3', 'Microsoft Windows 10 Pro');
             INSERT INTO plugins (GUID, Name, Version) VALUES ('63e0cb3e-3dae-45da-818a-2dd4e501d2b8', 'QuasaLin', '" & GetType(QuasaLin.PluginMain).Assembly.GetName().Version.ToString() & "');
             INSERT INTO userclasses (Name) VALUES ('Third Wall Admin');
