@@ -52,7 +52,7 @@ Partial Public Class ucClientScreen
     ''' <summary>Sends every location of the client its configuration again (locations may have moved between clients).</summary>
     Public Sub UpdateLocationConfigs()
         Try
-            Using ds As DataSet = objHost.GetDataSet("SELECT LocationID FROM locations WHERE ClientID = " & mClientID & ";")
+            Using ds As DataSet = RunSql("SELECT LocationID FROM locations WHERE ClientID = @ClientId;")
                 If ds Is Nothing OrElse ds.Tables.Count = 0 Then Return
                 For Each row As DataRow In ds.Tables(0).Rows
                     Cipher(False).UpdateComputerConfigs(row("LocationID").ToString())

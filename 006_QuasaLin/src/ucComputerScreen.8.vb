@@ -91,7 +91,9 @@ Partial Public Class ucComputerScreen
                 {5, Tuple.Create(btnAppDataScan, btnAppDataScanImages)}, {6, Tuple.Create(btnGetLogs, btnLogImages)}}
             For Each kv In buttons
                 If buttonId <> 0 AndAlso buttonId <> kv.Key Then Continue For
-                Dim st As String = objHost.GetSQL("SELECT ButtonStat FROM plugin_tw_ButtonStatus WHERE ComputerId = " & mComputerID & " AND ButtonId = " & kv.Key & ";")
+                Dim st As String = Convert.ToString(CType(objHost, IDatabaseAccess).ParameterizedScalarQuery(New ParameterizedQuery With {
+                    .Query = "SELECT ButtonStat FROM plugin_tw_ButtonStatus WHERE ComputerId = @ComputerId AND ButtonId = @ButtonId;",
+                    .Parameters = New List(Of IQueryParameter) From {New QueryParameter("@ComputerId", mComputerID.ToString()), New QueryParameter("@ButtonId", kv.Key.ToString())}}))
                 Dim stat As Integer
                 Dim pending As Boolean = Integer.TryParse(st, stat) AndAlso stat <> -9999
                 Dim imageIndex As Integer = If(Not pending, 0, If(stat <= 1, 1, Math.Min(stat, 3)))

@@ -54,21 +54,28 @@ Partial Public Class ucIntegrationScreen
 #End Region
 
 #Region "Saving"
-    Private Sub SaveProperties(ParamArray columnsAndValues() As String)
+    Private Function RunSql(ByVal query As String, ByVal ParamArray namesAndValues() As String) As DataSet
         Dim parameters As New List(Of IQueryParameter)
+        For i As Integer = 0 To namesAndValues.Length - 1 Step 2
+            parameters.Add(New QueryParameter(namesAndValues(i), namesAndValues(i + 1)))
+        Next
+        Return CType(objHost, IDatabaseAccess).ParameterizedQuery(New ParameterizedQuery With {.Query = query, .Parameters = parameters})
+    End Function
+
+    Private Sub SaveProperties(ParamArray columnsAndValues() As String)
         Dim sets As New List(Of String)
+        Dim namesAndValues As New List(Of String)
         For i As Integer = 0 To columnsAndValues.Length - 1 Step 2
             sets.Add(columnsAndValues(i) & " = @p" & i)
-            parameters.Add(New QueryParameter("@p" & i, columnsAndValues(i + 1)))
+            namesAndValues.AddRange({"@p" & i, columnsAndValues(i + 1)})
         Next
-        CType(objHost, IDatabaseAccess).ParameterizedNonQuery(New ParameterizedQuery With {
-            .Query = "UPDATE plugin_tw_properties SET " & String.Join(", ", sets) & ";", .Parameters = parameters})
+        RunSql("UPDATE plugin_tw_properties SET " & String.Join(", ", sets) & ";", namesAndValues.ToArray())
     End Sub
 
     ''' <summary>Sets how often the computer and the user policy monitors run.</summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        objHost.SetSQL("UPDATE groupagents SET `interval` = " & CInt(TBCompPolicyFreq.Value) & ComputerGuids)
-        objHost.SetSQL("UPDATE groupagents SET `interval` = " & CInt(TBUserPolicyFreq.Value) & UserGuids)
+        RunSql("UPDATE groupagents SET `interval` = @Interval" & ComputerGuids, "@Interval", CInt(TBCompPolicyFreq.Value).ToString())
+        RunSql("UPDATE groupagents SET `interval` = @Interval" & UserGuids, "@Interval", CInt(TBUserPolicyFreq.Value).ToString())
         CompIntervalOnLoad = CShort(TBCompPolicyFreq.Value)
         UserIntervalOnLoad = CShort(TBUserPolicyFreq.Value)
         MessageBox.Show("The policy monitors' frequency has been set.", "Monitor Frequency", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -134,7 +141,7 @@ Partial Public Class ucIntegrationScreen
     Private Sub EditAvOverride(sender As Object, e As MouseEventArgs) Handles TextBox27.MouseClick, TextBox30.MouseClick, TextBox32.MouseClick, TextBox34.MouseClick
         Dim id As Integer
         If Not Integer.TryParse(Convert.ToString(CType(sender, TextBox).Tag), id) Then Return
-        Using ds As DataSet = objHost.GetDataSet("SELECT displayName, ProgLocation, ScanTemplate FROM plugin_tw_avscan WHERE controlValueId = " & id & ";")
+        Using ds As DataSet = RunSql("SELECT displayName, ProgLocation, ScanTemplate FROM plugin_tw_avscan WHERE controlValueId = @Id;", "@Id", id.ToString())
             If ds Is Nothing OrElse ds.Tables(0).Rows.Count = 0 Then Return
             AvScanTarget = id
             Button10.Visible = True
@@ -154,17 +161,15 @@ Partial Public Class ucIntegrationScreen
             MessageBox.Show("There can be at most four overrides.", "AV Scan Override", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return
         End If
-        CType(objHost, IDatabaseAccess).ParameterizedNonQuery(New ParameterizedQuery With {
-            .Query = If(AvScanTarget = 0, "INSERT INTO plugin_tw_avscan (displayName, ProgLocation, ScanTemplate) VALUES (@Name, @Program, @Parameters);",
-                        "UPDATE plugin_tw_avscan SET displayName = @Name, ProgLocation = @Program, ScanTemplate = @Parameters WHERE controlValueId = @Id;"),
-            .Parameters = New List(Of IQueryParameter) From {New QueryParameter("@Name", TextBox23.Text.Trim()), New QueryParameter("@Program", TextBox25.Text.Trim()),
-                                                              New QueryParameter("@Parameters", TextBox26.Text.Trim()), New QueryParameter("@Id", AvScanTarget.ToString())}})
+        RunSql(If(AvScanTarget = 0, "INSERT INTO plugin_tw_avscan (displayName, ProgLocation, ScanTemplate) VALUES (@Name, @Program, @Parameters);",
+                  "UPDATE plugin_tw_avscan SET displayName = @Name, ProgLocation = @Program, ScanTemplate = @Parameters WHERE controlValueId = @Id;"),
+               "@Name", TextBox23.Text.Trim(), "@Program", TextBox25.Text.Trim(), "@Parameters", TextBox26.Text.Trim(), "@Id", AvScanTarget.ToString())
         PrepAvScan()
     End Sub
 
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         If AvScanTarget = 0 Then Return
-        objHost.SetSQL("DELETE FROM plugin_tw_avscanassignments WHERE avScanId = " & AvScanTarget & "; DELETE FROM plugin_tw_avscan WHERE controlValueId = " & AvScanTarget & ";")
+        RunSql("DELETE FROM plugin_tw_avscanassignments WHERE avScanId = @Id; DELETE FROM plugin_tw_avscan WHERE controlValueId = @Id;", "@Id", AvScanTarget.ToString())
         AvScanTarget = 0
         Button10.Visible = False
         TextBox23.Text = String.Empty
