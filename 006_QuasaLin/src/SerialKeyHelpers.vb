@@ -11,17 +11,8 @@ Public Class SerialKeyHelpers
     ''' <summary>Stored answers stay good for this many days without a new one.</summary>
     Private Const GraceDays As Integer = 7
 
-    Private Shared Function ReadProperty(host As IControlCenter, column As String) As String
-        Dim value As String = host.GetSQL("SELECT " & column & " FROM plugin_tw_properties LIMIT 1;")
-        If value Is Nothing OrElse value = "-9999" Then Return String.Empty
-        Return value
-    End Function
-
     Private Shared Sub SaveProperty(host As IControlCenter, column As String, value As String)
-        Dim db As IDatabaseAccess = CType(host, IDatabaseAccess)
-        db.ParameterizedNonQuery(New ParameterizedQuery With {
-            .Query = "INSERT INTO plugin_tw_properties (id, " & column & ", TWLicenseUpdated) VALUES (1, @Value, NOW()) ON DUPLICATE KEY UPDATE " & column & " = @Value, TWLicenseUpdated = NOW();",
-            .Parameters = New List(Of IQueryParameter) From {New QueryParameter("@Value", value)}})
+        RunSql(host, "INSERT INTO plugin_tw_properties (id, " & column & ", TWLicenseUpdated) VALUES (1, @Value, NOW()) ON DUPLICATE KEY UPDATE " & column & " = @Value, TWLicenseUpdated = NOW();", "@Value", value)
     End Sub
 
     ''' <summary>Asks the licence server; an error or a refusal gives String.Empty.</summary>

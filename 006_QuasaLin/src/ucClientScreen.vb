@@ -66,11 +66,7 @@ Partial Public Class ucClientScreen
 
     ''' <summary>Runs SQL with the client (@ClientId) and the given names and values as parameters.</summary>
     Private Function RunSql(ByVal query As String, ByVal ParamArray namesAndValues() As String) As DataSet
-        Dim parameters As New List(Of IQueryParameter) From {New QueryParameter("@ClientId", mClientID.ToString())}
-        For i As Integer = 0 To namesAndValues.Length - 1 Step 2
-            parameters.Add(New QueryParameter(namesAndValues(i), namesAndValues(i + 1)))
-        Next
-        Return CType(objHost, IDatabaseAccess).ParameterizedQuery(New ParameterizedQuery With {.Query = query, .Parameters = parameters})
+        Return Globals.RunSql(objHost, query, {"@ClientId", mClientID.ToString()}.Concat(namesAndValues).ToArray())
     End Function
 
     Private Function Count(ByVal query As String) As Integer

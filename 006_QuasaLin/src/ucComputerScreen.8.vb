@@ -63,18 +63,23 @@ Partial Public Class ucComputerScreen
     End Sub
 
     Private Sub ResetButtonClicked(id As Integer)
+        SetButtonClicked(id, False)
+        If id = 1 Then
+            btnAnnihilate.Enabled = True
+            btnScreensaver.Enabled = True
+            btnLockout.Enabled = True
+        End If
+    End Sub
+
+    Private Sub SetButtonClicked(id As Integer, clicked As Boolean)
         Select Case id
-            Case 1
-                IsolateBeenClicked = False
-                btnAnnihilate.Enabled = True
-                btnScreensaver.Enabled = True
-                btnLockout.Enabled = True
-            Case 2 : LockoutBeenClicked = False
-            Case 3 : SSBeenClicked = False
-            Case 4 : AnnihilateBeenClicked = False
-            Case 5 : AppDataScanBeenClicked = False
-            Case 6 : GetLogsBeenClicked = False
-            Case 8 : ResetAdminPassClicked = False
+            Case 1 : IsolateBeenClicked = clicked
+            Case 2 : LockoutBeenClicked = clicked
+            Case 3 : SSBeenClicked = clicked
+            Case 4 : AnnihilateBeenClicked = clicked
+            Case 5 : AppDataScanBeenClicked = clicked
+            Case 6 : GetLogsBeenClicked = clicked
+            Case 8 : ResetAdminPassClicked = clicked
         End Select
     End Sub
 
@@ -98,14 +103,7 @@ Partial Public Class ucComputerScreen
                 Dim pending As Boolean = Integer.TryParse(st, stat) AndAlso stat <> -9999
                 Dim imageIndex As Integer = If(Not pending, 0, If(stat <= 1, 1, Math.Min(stat, 3)))
                 If kv.Value.Item2.Images.Count > imageIndex Then kv.Value.Item1.Image = kv.Value.Item2.Images(imageIndex)
-                Select Case kv.Key
-                    Case 1 : IsolateBeenClicked = pending
-                    Case 2 : LockoutBeenClicked = pending
-                    Case 3 : SSBeenClicked = pending
-                    Case 4 : AnnihilateBeenClicked = pending
-                    Case 5 : AppDataScanBeenClicked = pending
-                    Case 6 : GetLogsBeenClicked = pending
-                End Select
+                SetButtonClicked(kv.Key, pending)
             Next
         Catch ex As Exception
             Logevent(MethodBase.GetCurrentMethod().ToString & " threw exception: " & ex.GetBaseException().ToString & "- " & ex.Message)

@@ -3,18 +3,11 @@ Imports System.Reflection
 Partial Public Class ucIntegrationScreen
     Inherits System.Windows.Forms.UserControl
 
-    ''' <summary>A plugin_tw_properties column, or "" when it is empty or there is no row.</summary>
-    Private Function ReadProperty(ByVal column As String) As String
-        Dim value As String = objHost.GetSQL("SELECT " & column & " FROM plugin_tw_properties LIMIT 1;")
-        If value Is Nothing OrElse value = "-9999" Then Return String.Empty
-        Return value
-    End Function
-
     ''' <summary>The ransomware monitor's bait folder, file name and static path, as agents get them.</summary>
     Private Sub PrepRansomwareCustomization()
-        SavedRmCustomPath = ReadProperty("RmCustomPath")
-        SavedRmCustomName = ReadProperty("RmCustomName")
-        SavedRmStaticPath = ReadProperty("RmStaticPath")
+        SavedRmCustomPath = ReadProperty(objHost, "RmCustomPath")
+        SavedRmCustomName = ReadProperty(objHost, "RmCustomName")
+        SavedRmStaticPath = ReadProperty(objHost, "RmStaticPath")
         tbCustomPath.Text = SavedRmCustomPath
         tbCustomName.Text = SavedRmCustomName
         tbStaticPath.Text = SavedRmStaticPath
@@ -22,11 +15,11 @@ Partial Public Class ucIntegrationScreen
 
     ''' <summary>The messages an isolated computer shows; the boxes are editable only while enabled.</summary>
     Private Sub PrepIsolateMessage()
-        tbIsolateTitle.Text = ReadProperty("IsolateMsgTitle")
-        tbIsolateBody.Text = ReadProperty("IsolateMsgBody")
-        tbRestoreNetTitle.Text = ReadProperty("IsolateRestoreTitle")
-        tbRestoreNetBody.Text = ReadProperty("IsolateRestoreBody")
-        Integer.TryParse(ReadProperty("IsolateTimeout"), SavedIsolateTimeout)
+        tbIsolateTitle.Text = ReadProperty(objHost, "IsolateMsgTitle")
+        tbIsolateBody.Text = ReadProperty(objHost, "IsolateMsgBody")
+        tbRestoreNetTitle.Text = ReadProperty(objHost, "IsolateRestoreTitle")
+        tbRestoreNetBody.Text = ReadProperty(objHost, "IsolateRestoreBody")
+        Integer.TryParse(ReadProperty(objHost, "IsolateTimeout"), SavedIsolateTimeout)
         cbIsolateMsgEnabled.Checked = tbIsolateTitle.Text <> String.Empty OrElse tbIsolateBody.Text <> String.Empty
         SetIsolateMessageEditable(cbIsolateMsgEnabled.Checked)
     End Sub
@@ -39,16 +32,16 @@ Partial Public Class ucIntegrationScreen
 
     ''' <summary>USB Wall v2 (FIPS-compliant encryption) is on when UsbWallType is "2".</summary>
     Private Sub PrepUsbWallType()
-        EnableUsbWallv2.Checked = ReadProperty("UsbWallType") = "2"
+        EnableUsbWallv2.Checked = ReadProperty(objHost, "UsbWallType") = "2"
         EnableUsbWallv2.Enabled = IsRunningAsThirdWallAdmin AndAlso Not EnableUsbWallv2.Checked
     End Sub
 
     ''' <summary>Which kinds of ticket the nightly job tidies (the Maint*Tix columns clsSync reads).</summary>
     Private Sub PrepTickets()
-        MaintainAelfTickets = ReadProperty("MaintAelfTix") = "1"
-        MaintainMelcTickets = ReadProperty("MaintMelcTix") = "1"
-        MaintainDeraTickets = ReadProperty("MaintDeraTix") = "1"
-        MaintainEulrTickets = ReadProperty("MaintEulrTix") = "1"
+        MaintainAelfTickets = ReadProperty(objHost, "MaintAelfTix") = "1"
+        MaintainMelcTickets = ReadProperty(objHost, "MaintMelcTix") = "1"
+        MaintainDeraTickets = ReadProperty(objHost, "MaintDeraTix") = "1"
+        MaintainEulrTickets = ReadProperty(objHost, "MaintEulrTix") = "1"
         AelfMaintCB.Checked = MaintainAelfTickets
         MelcMaintCB.Checked = MaintainMelcTickets
         DeraMaintCB.Checked = MaintainDeraTickets
@@ -87,7 +80,7 @@ Partial Public Class ucIntegrationScreen
 
     ''' <summary>The name that replaces the local administrator's in the location screen's reports (AltName).</summary>
     Private Sub PrepAdminNameOverride()
-        AdminNameOverride = ReadProperty("AltName")
+        AdminNameOverride = ReadProperty(objHost, "AltName")
         tbAdminName.Text = AdminNameOverride
         AnoStatusDisplay.Text = If(AdminNameOverride = String.Empty, "- Inactive", "- Active")
         btnSaveAdminNameOverride.Enabled = IsRunningAsThirdWallAdmin

@@ -54,14 +54,6 @@ Partial Public Class ucIntegrationScreen
 #End Region
 
 #Region "Saving"
-    Private Function RunSql(ByVal query As String, ByVal ParamArray namesAndValues() As String) As DataSet
-        Dim parameters As New List(Of IQueryParameter)
-        For i As Integer = 0 To namesAndValues.Length - 1 Step 2
-            parameters.Add(New QueryParameter(namesAndValues(i), namesAndValues(i + 1)))
-        Next
-        Return CType(objHost, IDatabaseAccess).ParameterizedQuery(New ParameterizedQuery With {.Query = query, .Parameters = parameters})
-    End Function
-
     Private Sub SaveProperties(ParamArray columnsAndValues() As String)
         Dim sets As New List(Of String)
         Dim namesAndValues As New List(Of String)
@@ -69,13 +61,13 @@ Partial Public Class ucIntegrationScreen
             sets.Add(columnsAndValues(i) & " = @p" & i)
             namesAndValues.AddRange({"@p" & i, columnsAndValues(i + 1)})
         Next
-        RunSql("UPDATE plugin_tw_properties SET " & String.Join(", ", sets) & ";", namesAndValues.ToArray())
+        RunSql(objHost, "UPDATE plugin_tw_properties SET " & String.Join(", ", sets) & ";", namesAndValues.ToArray())
     End Sub
 
     ''' <summary>Sets how often the computer and the user policy monitors run.</summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
-        RunSql("UPDATE groupagents SET `interval` = @Interval" & ComputerGuids, "@Interval", CInt(TBCompPolicyFreq.Value).ToString())
-        RunSql("UPDATE groupagents SET `interval` = @Interval" & UserGuids, "@Interval", CInt(TBUserPolicyFreq.Value).ToString())
+        RunSql(objHost, "UPDATE groupagents SET `interval` = @Interval" & ComputerGuids, "@Interval", CInt(TBCompPolicyFreq.Value).ToString())
+        RunSql(objHost, "UPDATE groupagents SET `interval` = @Interval" & UserGuids, "@Interval", CInt(TBUserPolicyFreq.Value).ToString())
         CompIntervalOnLoad = CShort(TBCompPolicyFreq.Value)
         UserIntervalOnLoad = CShort(TBUserPolicyFreq.Value)
         MessageBox.Show("The policy monitors' frequency has been set.", "Monitor Frequency", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -141,7 +133,7 @@ Partial Public Class ucIntegrationScreen
     Private Sub EditAvOverride(sender As Object, e As MouseEventArgs) Handles TextBox27.MouseClick, TextBox30.MouseClick, TextBox32.MouseClick, TextBox34.MouseClick
         Dim id As Integer
         If Not Integer.TryParse(Convert.ToString(CType(sender, TextBox).Tag), id) Then Return
-        Using ds As DataSet = RunSql("SELECT displayName, ProgLocation, ScanTemplate FROM plugin_tw_avscan WHERE controlValueId = @Id;", "@Id", id.ToString())
+        Using ds As DataSet = RunSql(objHost, "SELECT displayName, ProgLocation, ScanTemplate FROM plugin_tw_avscan WHERE controlValueId = @Id;", "@Id", id.ToString())
             If ds Is Nothing OrElse ds.Tables(0).Rows.Count = 0 Then Return
             AvScanTarget = id
             Button10.Visible = True
@@ -161,7 +153,7 @@ Partial Public Class ucIntegrationScreen
             MessageBox.Show("There can be at most four overrides.", "AV Scan Override", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return
         End If
-        RunSql(If(AvScanTarget = 0, "INSERT INTO plugin_tw_avscan (displayName, ProgLocation, ScanTemplate) VALUES (@Name, @Program, @Parameters);",
+        RunSql(objHost, If(AvScanTarget = 0, "INSERT INTO plugin_tw_avscan (displayName, ProgLocation, ScanTemplate) VALUES (@Name, @Program, @Parameters);",
                   "UPDATE plugin_tw_avscan SET displayName = @Name, ProgLocation = @Program, ScanTemplate = @Parameters WHERE controlValueId = @Id;"),
                "@Name", TextBox23.Text.Trim(), "@Program", TextBox25.Text.Trim(), "@Parameters", TextBox26.Text.Trim(), "@Id", AvScanTarget.ToString())
         PrepAvScan()
@@ -169,7 +161,7 @@ Partial Public Class ucIntegrationScreen
 
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         If AvScanTarget = 0 Then Return
-        RunSql("DELETE FROM plugin_tw_avscanassignments WHERE avScanId = @Id; DELETE FROM plugin_tw_avscan WHERE controlValueId = @Id;", "@Id", AvScanTarget.ToString())
+        RunSql(objHost, "DELETE FROM plugin_tw_avscanassignments WHERE avScanId = @Id; DELETE FROM plugin_tw_avscan WHERE controlValueId = @Id;", "@Id", AvScanTarget.ToString())
         AvScanTarget = 0
         Button10.Visible = False
         TextBox23.Text = String.Empty
