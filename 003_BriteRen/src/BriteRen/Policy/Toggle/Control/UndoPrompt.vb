@@ -101,7 +101,6 @@ Public Class UndoPrompt
             msgTempExcept = Nothing
             TempBlockIsActive = Nothing
 
-            Dispose(True)
             GC.SuppressFinalize(Me)
 
 
