@@ -39,21 +39,17 @@ Public Class ClientScreenTests
         Dim host = HostDatabase.Installed()
         Dim screen As New ucClientScreen(1, host)
         Using f = ShowOnForm(screen)
-            Raise(screen.LinkLabel1, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(screen.LinkLabel1.Links(0)))
+            ClickLink(screen.LinkLabel1)
             screen.Button1.PerformClick()
             Assert.Equal("3", host.GetSQL("SELECT COUNT(*) FROM commands WHERE Command = 1064 AND Parameters = '000000000000000000000000000000';"))
             Assert.Equal("3", screen.tbComputersAvail.Text)
             Assert.Equal("0", screen.tbComputersComplete.Text)
             host.SetSQL("INSERT INTO plugin_tw_exeauditstats (ClientId, ComputerId, DateTime) SELECT ClientID, ComputerID, NOW() FROM computers WHERE LocationID = 2;")
-            Tick(screen.Timer1)
+            Raise(screen.Timer1, "OnTick", EventArgs.Empty)
             Assert.Equal("2", screen.tbComputersComplete.Text)
             Assert.Equal("66%", screen.tbPercentComplete.Text)
             Assert.True(screen.Timer1.Enabled)
         End Using
-    End Sub
-
-    Private Shared Sub Tick(timer As Timer)
-        GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(timer, {EventArgs.Empty})
     End Sub
 
     <Fact>
@@ -63,7 +59,7 @@ Public Class ClientScreenTests
                      INSERT INTO plugin_tw_exeauditstats (ClientId, ComputerId, DateTime) VALUES (1, 2, NOW());")
         Dim screen As New ucClientScreen(1, host)
         Using f = ShowOnForm(screen)
-            Raise(screen.LinkLabel1, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(screen.LinkLabel1.Links(0)))
+            ClickLink(screen.LinkLabel1)
             screen.Button4.PerformClick()
             Dim grid = screen.dgExceptions
             Dim zoom = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("Exceptionpath").Value.ToString().Contains("zoom")).Index

@@ -46,9 +46,13 @@ Public Module Dialogs
         Return CType(parent.Controls.Find(name, True).Single(), T)
     End Function
 
-    ''' <summary>Calls the protected On... method of a control, e.g. OnLinkClicked.</summary>
-    Public Sub Raise(target As Control, method As String, args As EventArgs)
+    ''' <summary>Calls the protected On... method of a control or component, e.g. OnLinkClicked, or a timer's OnTick.</summary>
+    Public Sub Raise(target As Object, method As String, args As EventArgs)
         target.GetType().GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).Invoke(target, {args})
+    End Sub
+
+    Public Sub ClickLink(link As LinkLabel)
+        Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
     End Sub
 
     Private ReadOnly LogUiException As Threading.ThreadExceptionEventHandler = Sub(sender, e) Console.WriteLine("UI exception: " & e.Exception.Message)

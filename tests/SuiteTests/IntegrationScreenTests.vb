@@ -8,17 +8,12 @@ Public Class IntegrationScreenTests
         Return tabs.ConfigInit().Controls.OfType(Of ucIntegrationScreen)().Single()
     End Function
 
-    Private Shared Sub OpenPanel(screen As ucIntegrationScreen, link As String)
-        Dim target = Find(Of LinkLabel)(screen, link)
-        Raise(target, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(target.Links(0)))
-    End Sub
-
     <Fact>
     Public Sub SetsTheMonitorFrequency()
         Dim host = HostDatabase.Installed()
         Dim screen = OpenSystemTab(host)
         Using f = ShowOnForm(screen), answers = KeepAnswering("OK")
-            OpenPanel(screen, "LinkMonitorFrequency")
+            ClickLink(Find(Of LinkLabel)(screen, "LinkMonitorFrequency"))
             Find(Of TrackBar)(screen, "TBCompPolicyFreq").Value = 900
             Find(Of TrackBar)(screen, "TBUserPolicyFreq").Value = 1800
             Find(Of Button)(screen, "Button1").PerformClick()
@@ -33,11 +28,11 @@ Public Class IntegrationScreenTests
         host.SetSQL("CALL TW_LocationInsert(2);")
         Dim screen = OpenSystemTab(host)
         Using f = ShowOnForm(screen), answers = KeepAnswering("OK")
-            OpenPanel(screen, "LinkRansomwareSettings")
+            ClickLink(Find(Of LinkLabel)(screen, "LinkRansomwareSettings"))
             Find(Of TextBox)(screen, "tbCustomName").Text = "Budget"
             Find(Of TextBox)(screen, "tbStaticPath").Text = "C:\Shares"
             Find(Of Button)(screen, "ButtonSetTWRM").PerformClick()
-            OpenPanel(screen, "LinkIsolateSettings")
+            ClickLink(Find(Of LinkLabel)(screen, "LinkIsolateSettings"))
             UserClick(Find(Of CheckBox)(screen, "cbIsolateMsgEnabled"))
             Find(Of TextBox)(screen, "tbIsolateTitle").Text = "Isolated"
             Find(Of TextBox)(screen, "tbIsolateBody").Text = "Call the help desk"
@@ -61,7 +56,7 @@ Public Class IntegrationScreenTests
         SvrOps.Rekey(host)
         Dim screen = OpenSystemTab(host)
         Using server As New HostWebServer(host, "https://+:443/"), f = ShowOnForm(screen), answers = KeepAnswering("OK"), yes = KeepAnswering("Yes")
-            OpenPanel(screen, "LinkUtilities")
+            ClickLink(Find(Of LinkLabel)(screen, "LinkUtilities"))
             server.Start()
             Raise(Find(Of PictureBox)(screen, "PictureBox6"), "OnClick", EventArgs.Empty)
             Assert.Equal("1", host.GetSQL("SELECT twnDisableRdp FROM plugin_tw_locationvalues_back WHERE LocationId = 2;"))
@@ -79,7 +74,7 @@ Public Class IntegrationScreenTests
         host.SetSQL("INSERT INTO plugin_tw_profiles (ProfileName, ProfileConfig) VALUES ('Office', '0*|*1:" & legacy & "*|*0*|*');")
         Dim screen = OpenSystemTab(host)
         Using f = ShowOnForm(screen), answers = KeepAnswering("OK")
-            OpenPanel(screen, "LinkUsbWall")
+            ClickLink(Find(Of LinkLabel)(screen, "LinkUsbWall"))
             UserClick(Find(Of CheckBox)(screen, "EnableUsbWallv2"))
             Find(Of TextBox)(screen, "TextBoxFipsPass").Text = "site-secret-1"
             Find(Of Button)(screen, "EnableFipsButton").PerformClick()
@@ -98,7 +93,7 @@ Public Class IntegrationScreenTests
         Dim host = HostDatabase.Installed()
         Dim screen = OpenSystemTab(host)
         Using f = ShowOnForm(screen), answers = KeepAnswering("OK")
-            OpenPanel(screen, "LinkAvScan")
+            ClickLink(Find(Of LinkLabel)(screen, "LinkAvScan"))
             Dim add = Find(Of Label)(screen, "Label19")
             Raise(add, "OnClick", EventArgs.Empty)
             Find(Of TextBox)(screen, "TextBox23").Text = "Defender"

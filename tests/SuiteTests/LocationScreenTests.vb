@@ -56,7 +56,7 @@ Public Class LocationScreenTests
             Answer(Of UndoPrompt)(Sub(p) Find(Of Button)(p, "Button3").PerformClick())
             Dim guest = AllControls(screen).OfType(Of PolicyControl)().Single(Function(p) p.PolicyDBTableName = "twnDisableGuestAcct")
             Dim link = Find(Of LinkLabel)(guest, "UndoButton")
-            Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+            ClickLink(link)
         End Using
         Assert.Equal("0", host.GetSQL("SELECT twnDisableGuestAcct FROM plugin_tw_locationvalues WHERE LocationId = 2;"))
         Assert.Equal("0", host.GetSQL("SELECT COUNT(*) FROM plugin_tw_datevalues WHERE LocationId = 2;"))

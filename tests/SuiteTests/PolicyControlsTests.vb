@@ -16,7 +16,7 @@ Public Class PolicyControlsTests
             AddHandler pc.UndoButtonPressed, Sub(state) undone = state
             Answer(Of UndoPrompt)(Sub(p) Find(Of Button)(p, "Button3").PerformClick())
             Dim link = Find(Of LinkLabel)(pc, "UndoButton")
-            Raise(link, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(link.Links(0)))
+            ClickLink(link)
             Assert.True(undone)
             Assert.False(pc.PolicyStateOnDB)
             Assert.Null(pc.PolicyDateOnDB)
