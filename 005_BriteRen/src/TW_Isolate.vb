@@ -45,7 +45,7 @@ Public Class TW_Isolate
         End If
         Logevent("Isolating this computer")
         Netsh("advfirewall set allprofiles firewallpolicy blockinbound,blockoutbound")
-        Netsh("advfirewall firewall add rule name=""ThirdWall Isolation"" dir=out action=allow program=""%ProgramFiles%\LabTech\LTSVC.exe""")
+        Netsh("advfirewall firewall add rule name=""ThirdWall Isolation"" dir=out action=allow program=""%windir%\LTSvc\LTSVC.exe""")
         Using key = Registry.LocalMachine.CreateSubKey(StoreKey)
             key.SetValue("Isolated", Date.Now.ToString("o"))
         End Using

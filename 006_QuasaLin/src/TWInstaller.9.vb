@@ -322,7 +322,7 @@ WHERE LocationId = " & strLocationID.ToString & ";"
     End Sub
     ''' <summary>
     ''' For each stored date value, resolves its policy column, deletes the date value, zeroes the
-    ''' column and records a config update attributed to user 1.
+    ''' column and queues a config update to the location's computers.
     ''' </summary>
     Public Shared Sub UndoAll(host As LabTech.Interfaces.IControlCenter, mLocationId As Integer)
         Try
@@ -360,11 +360,7 @@ WHERE LocationId = " & strLocationID.ToString & ";"
                     ' Writing 0 into the policy column is what makes LocationHasPolicies stop
                     ' counting it, since that query treats '0' and '*UNDO*' as no policy.
                     Dim sSet As String = String.Format("CALL TW_SetLocationValues(""" & sDateTarget & """, " & mLocationId & ");")
-                    Dim intUserId As Integer = 1
-                    Dim uinfo As LabTech.Interfaces.UserInfo = host.GetUser(intUserId)
-                    ' Backslashes and quotes are doubled for the SQL string literal; a Nothing
-                    ' name becomes empty.
-                    Dim SQL As String = "CALL TW_LocationConfigUpdate('" & If(uinfo.Name, String.Empty).Replace("\", "\\").Replace("'", "''") & "', 1, " & mLocationId & ");"
+                    Dim SQL As String = "CALL TW_LocationConfigUpdate(1, " & mLocationId & ");"
                     ' Order: delete the date value, zero the location value, then record the
                     ' update.
                     host.GetDataSet(sDelete)

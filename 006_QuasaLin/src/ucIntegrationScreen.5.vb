@@ -231,7 +231,7 @@ Partial Public Class ucIntegrationScreen
         Dim utility = commands(sender)
         If MessageBox.Show("Run '" & utility.Item2 & "' on the server?", "Third Wall Utilities", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then Return
         Dim done As Boolean = SendServerCommand(utility.Item1)
-        If done AndAlso utility.Item1 = "8" Then PictureBox7.Enabled = True
+        If done AndAlso (utility.Item1 = "8" OrElse utility.Item1 = "9") Then PictureBox7.Enabled = (utility.Item1 = "8")
         MessageBox.Show("'" & utility.Item2 & "' " & If(done, "has run on the server.", "did not run; see the server's log."), "Third Wall Utilities", MessageBoxButtons.OK, If(done, MessageBoxIcon.Information, MessageBoxIcon.Exclamation))
     End Sub
 

@@ -62,8 +62,23 @@ Public Class IntegrationScreenTests
             Assert.Equal("1", host.GetSQL("SELECT twnDisableRdp FROM plugin_tw_locationvalues_back WHERE LocationId = 2;"))
             host.SetSQL("UPDATE plugin_tw_locationvalues SET twnDisableRdp = '0';")
             Raise(Find(Of PictureBox)(screen, "PictureBox7"), "OnClick", EventArgs.Empty)
+            Assert.False(Find(Of PictureBox)(screen, "PictureBox7").Enabled)
         End Using
         Assert.Equal("1", host.GetSQL("SELECT twnDisableRdp FROM plugin_tw_locationvalues WHERE LocationId = 2;"))
+    End Sub
+
+    <Fact>
+    Public Sub UndoAllFromAllClearsTheLocationAndUpdatesItsComputers()
+        Dim host = HostDatabase.Installed()
+        host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableRdp>1</field></Table>', 2);
+            CALL TW_SetDateValues('<Table><field name=EventTarget>twnDisableRdp</field></Table>', 2, NULL);")
+        Dim screen = OpenSystemTab(host)
+        Using f = ShowOnForm(screen), yes = KeepAnswering("Yes")
+            ClickLink(Find(Of LinkLabel)(screen, "LinkUtilities"))
+            Find(Of Button)(screen, "Button2").PerformClick()
+        End Using
+        Assert.Equal("0", host.GetSQL("SELECT twnDisableRdp FROM plugin_tw_locationvalues WHERE LocationId = 2;"))
+        Assert.Equal("1,2", host.GetSQL("SELECT GROUP_CONCAT(ComputerID ORDER BY ComputerID) FROM commands WHERE Command = 22;"))
     End Sub
 
     <Fact>
