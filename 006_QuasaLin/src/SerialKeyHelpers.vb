@@ -28,8 +28,9 @@ Public Class SerialKeyHelpers
         End Try
     End Function
 
+    ''' <summary>True also for an install that was never activated (no answer stored yet).</summary>
     Public Shared Function WasLicenseUpdatedWithinGracePeriod(host As IControlCenter) As Boolean
-        Return ReadProperty(host, "TWLicenseUpdated >= NOW() - INTERVAL " & GraceDays & " DAY") = "1"
+        Return ReadProperty(host, "IFNULL(TWLicenseUpdated >= NOW() - INTERVAL " & GraceDays & " DAY, 1)") = "1"
     End Function
 
     Public Shared Function GetTwProductTypeFromDb(host As IControlCenter) As String
@@ -61,11 +62,11 @@ Public Class SerialKeyHelpers
     End Function
 
     Public Shared Sub SaveTwProductType(host As IControlCenter, productType As String)
-        SaveProperty(host, "TWProductType", productType)
+        If productType <> String.Empty Then SaveProperty(host, "TWProductType", productType)
     End Sub
 
     Public Shared Sub SaveTwLicenseState(host As IControlCenter, state As String)
-        SaveProperty(host, "TWSubscriptionStatus", state)
+        If state <> String.Empty Then SaveProperty(host, "TWSubscriptionStatus", state)
     End Sub
 
     ''' <summary>Saves a key that the licence server accepted.</summary>

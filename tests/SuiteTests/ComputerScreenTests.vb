@@ -14,7 +14,7 @@ Public Class ComputerScreenTests
 
     <Fact>
     Public Sub ShowsTheComputersExceptionsFromTheDatabase()
-        Dim host = HostDatabase.Installed()
+        Dim host = HostDatabase.Lapsed()
         host.SetSQL("CALL TW_SetComputerValues('<Table><field name=twcDoNotDisableRdp>1</field></Table>', 2); CALL TW_SetDateValues('<Table><field name=EventTarget>twcDoNotDisableRdp</field></Table>', 0, 2);")
         Dim screen = OpenComputer(host, 2)
         Using f = ShowOnForm(screen)
@@ -25,7 +25,7 @@ Public Class ComputerScreenTests
 
     <Fact>
     Public Sub SwitchingAnExceptionStoresItAndQueuesTheUndoOfThePolicy()
-        Dim host = HostDatabase.Installed()
+        Dim host = HostDatabase.Lapsed()
         Dim screen = OpenComputer(host, 2)
         Using f = ShowOnForm(screen)
             Dim msi = ExceptionSwitch(screen, "twcDoNotDisableMSI")
@@ -40,7 +40,7 @@ Public Class ComputerScreenTests
 
     <Fact>
     Public Sub ExceptAllAndRemoveAllExceptTheLocationsPoliciesAndTakeTheExceptionsBack()
-        Dim host = HostDatabase.Installed()
+        Dim host = HostDatabase.Lapsed()
         host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableRdp>1</field></Table>', 2); CALL TW_SetDateValues('<Table><field name=EventTarget>twnDisableRdp</field></Table>', 2, 0);")
         Dim screen = OpenComputer(host, 2)
         Using f = ShowOnForm(screen)
@@ -56,7 +56,7 @@ Public Class ComputerScreenTests
 
     <Fact>
     Public Sub AConfirmedEmergencyButtonQueuesItsCommandAndRecordsTheButton()
-        Dim host = HostDatabase.Installed()
+        Dim host = HostDatabase.Lapsed()
         Dim screen = OpenComputer(host, 2)
         Using f = ShowOnForm(screen)
             Answer(Of ButtonPrompt)(Sub(p) p.ButtonContinue.PerformClick())
@@ -69,7 +69,7 @@ Public Class ComputerScreenTests
 
     <Fact>
     Public Sub ShowsTheTwapsPasswordDecrypted()
-        Dim host = HostDatabase.Installed()
+        Dim host = HostDatabase.Lapsed()
         Dim key = Convert.ToBase64String(Security.Cryptography.Aes.Create().Key)
         Dim assigned As String
         Using convert_ As New TWMath.TextConvert

@@ -19,27 +19,54 @@ Public Class CoreTests
     End Sub
 
     <Fact>
-    Public Sub ARefusingLicenceServerLeavesTheProductFreeOrVirginAndNoClientTab()
+    Public Sub AKeylessInstallIsVirginAndAsksOnceForAKeyThatTheRefusingServerDoesNotTake()
         Dim host = HostDatabase.Installed()
-        Using licence As New LicenceServer("http://localhost:8087/twls/")
+        Using licence As New LicenceServer("http://localhost:8087/twls/"), prompt As New Timer With {.Interval = 50}
             licence.Start()
-            Globals.MyProductType = String.Empty
-            Globals.MyProductSubscriptionStatus = String.Empty
             Dim tabs As New TabClass
             tabs.Initialize(host)
-            Assert.Equal("free", Globals.MyProductType)
-            Assert.Null(tabs.ClientInit(1))
-
-            ' A key that the licence server refuses is neither taken nor stored.
-            SerialKeyHelpers.SaveTwLicenseKey(host, "TW-KEY-1")
-            host.SetSQL("UPDATE plugin_tw_properties SET TWLicenseUpdated = NULL;")
-            SerialKeyHelpers.UpdateMyLicense(host)
-            Assert.Equal("free", Globals.MyProductType)
-            Assert.Equal("", host.GetSQL("SELECT IFNULL(TWProductType, '') FROM plugin_tw_properties;"))
-
-            host.SetSQL("UPDATE plugin_tw_properties SET TWLicenseKey = NULL;")
-            SerialKeyHelpers.UpdateMyLicense(host)
             Assert.Equal("virgin", Globals.MyProductType)
+            Assert.Null(tabs.ClientInit(1))
+            Dim prompts As Integer = 0, refusal As String = Nothing
+            AddHandler prompt.Tick, Sub()
+                                        For Each p In Application.OpenForms.OfType(Of LocationLicensingPopout)().Where(Function(x) x.Visible).ToList()
+                                            prompts += 1
+                                            p.TextLicenseKey.Text = "TW-KEY-1"
+                                            p.ButtonActivate.PerformClick()
+                                            refusal = p.LabelMessage.Text
+                                            p.ButtonLater.PerformClick()
+                                        Next
+                                    End Sub
+            prompt.Start()
+            Dim screen = tabs.LocationInit(2).Controls.OfType(Of ucLocationScreen)().Single()
+            Using f = ShowOnForm(screen)
+                Assert.Equal(1, prompts)
+                Assert.Equal("The licence server did not accept this key.", refusal)
+                Assert.False(Find(Of Button)(screen, "btnSave").Enabled)
+            End Using
+        End Using
+        Assert.Equal("virgin", host.GetSQL("SELECT TWProductType FROM plugin_tw_properties;"))
+        Assert.Equal("", host.GetSQL("SELECT CONCAT(IFNULL(TWLicenseKey, ''), IFNULL(TWLicenseUpdated, '')) FROM plugin_tw_properties;"))
+    End Sub
+
+    <Fact>
+    Public Sub ARefusalLeavesTheStoredLicenceAsItWasAndALapsedOneRunsFree()
+        Dim host = HostDatabase.Installed()
+        host.SetSQL("UPDATE plugin_tw_properties SET TWLicenseKey = 'TW-KEY-1', TWProductType = 'logon', TWLicenseUpdated = NOW() - INTERVAL 2 DAY;")
+        Dim answered = host.GetSQL("SELECT TWLicenseUpdated FROM plugin_tw_properties;")
+        Using licence As New LicenceServer("http://localhost:8087/twls/")
+            licence.Start()
+            Dim tabs As New TabClass
+            tabs.Initialize(host)
+            Using f = ShowOnForm(tabs.LocationInit(2).Controls.OfType(Of ucLocationScreen)().Single())
+            End Using
+            Assert.Equal("logon", Globals.MyProductType)
+            Assert.Equal(answered, host.GetSQL("SELECT TWLicenseUpdated FROM plugin_tw_properties;"))
+            Assert.Equal("logon", host.GetSQL("SELECT TWProductType FROM plugin_tw_properties;"))
+
+            host.SetSQL("UPDATE plugin_tw_properties SET TWLicenseUpdated = NOW() - INTERVAL 8 DAY;")
+            SerialKeyHelpers.UpdateMyLicense(host)
+            Assert.Equal("free", Globals.MyProductType)
         End Using
     End Sub
 

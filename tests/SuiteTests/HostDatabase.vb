@@ -24,6 +24,9 @@ Public Class HostDatabase
             INSERT INTO userclasses (Name) VALUES ('Third Wall Admin');
             INSERT INTO users (Name, ClientID) VALUES ('admin', '1');")
         host.Log.Clear()
+        ' As in a newly started Control Center, nothing is known yet of the licence.
+        QuasaLin.Globals.MyProductType = String.Empty
+        QuasaLin.Globals.MyProductSubscriptionStatus = String.Empty
         Return host
     End Function
 
@@ -32,6 +35,13 @@ Public Class HostDatabase
         Dim host = Fresh()
         Dim permissions As New QuasaLin.iPermissions
         permissions.Initialize(host)
+        Return host
+    End Function
+
+    ''' <summary>Installed, with a licence key whose last answer is older than the grace period: the product runs as "free".</summary>
+    Public Shared Function Lapsed() As HostServices
+        Dim host = Installed()
+        host.SetSQL("UPDATE plugin_tw_properties SET TWLicenseKey = 'TW-KEY-1', TWLicenseUpdated = NOW() - INTERVAL 30 DAY;")
         Return host
     End Function
 End Class

@@ -20,7 +20,7 @@ Public Class LocationScreenTests
 
     <Fact>
     Public Sub LoadsTheLocationsValuesIntoTheSwitches()
-        Dim host = HostDatabase.Installed()
+        Dim host = HostDatabase.Lapsed()
         host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableRdp>1</field></Table>', 2); CALL TW_SetDateValues('<Table><field name=EventTarget>twnDisableRdp</field></Table>', 2, 0);")
         Dim screen = OpenLocation(host, 2)
         Using f = ShowOnForm(screen)
@@ -34,7 +34,7 @@ Public Class LocationScreenTests
 
     <Fact>
     Public Sub SwitchingAPolicyAndClickingSaveStoresIt()
-        Dim host = HostDatabase.Installed()
+        Dim host = HostDatabase.Lapsed()
         Dim screen = OpenLocation(host, 2)
         Using f = ShowOnForm(screen)
             Dim upnp = AllControls(screen).OfType(Of PolicyControl)().Single(Function(p) p.PolicyDBTableName = "twnDisableUPnP")
@@ -49,7 +49,7 @@ Public Class LocationScreenTests
 
     <Fact>
     Public Sub UndoingAPolicyClearsItAndQueuesTheUndoToTheLocationsComputers()
-        Dim host = HostDatabase.Installed()
+        Dim host = HostDatabase.Lapsed()
         host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableGuestAcct>1</field></Table>', 2); CALL TW_SetDateValues('<Table><field name=EventTarget>twnDisableGuestAcct</field></Table>', 2, 0);")
         Dim screen = OpenLocation(host, 2)
         Using f = ShowOnForm(screen), answers = KeepAnswering("OK")
@@ -65,7 +65,7 @@ Public Class LocationScreenTests
 
     <Fact>
     Public Sub AProfileSavedFromOneLocationIsAppliedToAnother()
-        Dim host = HostDatabase.Installed()
+        Dim host = HostDatabase.Lapsed()
         host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableRdp>1</field></Table>', 2); CALL TW_SetDateValues('<Table><field name=EventTarget>twnDisableRdp</field></Table>', 2, 0);")
         Dim office = OpenLocation(host, 2)
         Using f = ShowOnForm(office), answers = KeepAnswering("OK")

@@ -206,7 +206,7 @@ CREATE TABLE IF NOT EXISTS plugin_tw_properties (
   MaintAelfTix VARCHAR(2) NULL, MaintMelcTix VARCHAR(2) NULL, MaintDeraTix VARCHAR(2) NULL, MaintEulrTix VARCHAR(2) NULL,
   RmCustomPath TEXT NULL, RmCustomName TEXT NULL, RmStaticPath TEXT NULL, IsolateTimeout VARCHAR(16) NULL,
   IsolateMsgTitle TEXT NULL, IsolateMsgBody TEXT NULL, IsolateRestoreTitle TEXT NULL, IsolateRestoreBody TEXT NULL, TWAdminNotice VARCHAR(64) NULL,
-  TWLicenseKey VARCHAR(255) NULL, TWProductType VARCHAR(64) NULL, TWSubscriptionStatus VARCHAR(255) NULL, TWLicenseUpdated DATETIME NULL
+  TWLicenseKey VARCHAR(255) NULL, TWProductType VARCHAR(64) NULL DEFAULT 'virgin', TWSubscriptionStatus VARCHAR(255) NULL, TWLicenseUpdated DATETIME NULL
 );
 INSERT IGNORE INTO plugin_tw_properties (id) VALUES (1);
 CREATE TABLE IF NOT EXISTS plugin_tw_tempexempts (
