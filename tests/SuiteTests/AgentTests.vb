@@ -43,6 +43,31 @@ Public Class AgentTests
     End Sub
 
     <Fact>
+    Public Sub AnAvOverrideReachesTheAgentWithoutFipsAndItsRemovalLeavesAnEmptyTable()
+        Dim host = AgentHost()
+        host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableRdp>1</field></Table>', 2);
+                     INSERT INTO plugin_tw_avscan (displayName, ProgLocation, ScanTemplate) VALUES ('Defender quick', 'C:\\Program Files\\Windows Defender\\MpCmdRun.exe', '/Scan /Type 1');
+                     INSERT INTO plugin_tw_avscanassignments (avScanId, LocationId) VALUES (LAST_INSERT_ID(), 2);")
+        Dim server As New QuasaLin.clsConfigGet
+        server.Initialize(host)
+        Dim config As New clsConfig
+        config.Initialize(host)
+        Dim avCfg = Environment.ExpandEnvironmentVariables("%windir%\LTSvc\AVCfg.xml")
+        config.ProcessConfigData(server.GetConfigData(2, Nothing))
+        Assert.Contains("<twnDisableRdp>1</twnDisableRdp>", Store("XMLDataConfig"))
+        Assert.Matches("<ProgLocation>[^<]+</ProgLocation><ScanTemplate>[^<]+</ScanTemplate>", File.ReadAllText(avCfg))
+
+        Dim screen = IntegrationScreenTests.OpenSystemTab(host)
+        Using f = ShowOnForm(screen), answers = KeepAnswering("OK")
+            ClickLink(Find(Of LinkLabel)(screen, "LinkAvScan"))
+            Raise(Find(Of TextBox)(screen, "TextBox27"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
+            Find(Of Button)(screen, "Button10").PerformClick()
+        End Using
+        config.ProcessConfigData(server.GetConfigData(2, Nothing))
+        Assert.Equal("<NewDataSet><Table></Table></NewDataSet>", File.ReadAllText(avCfg))
+    End Sub
+
+    <Fact>
     Public Sub TheTrayShowsTheServicesMessage()
         Dim tray As New TrayUserMessage
         tray.Initialize(AgentHost())

@@ -2,7 +2,7 @@ Imports QuasaLin
 Imports RmmHost
 
 Public Class IntegrationScreenTests
-    Private Shared Function OpenSystemTab(host As HostServices) As ucIntegrationScreen
+    Friend Shared Function OpenSystemTab(host As HostServices) As ucIntegrationScreen
         Dim tabs As New TabClass
         tabs.Initialize(host)
         Return tabs.ConfigInit().Controls.OfType(Of ucIntegrationScreen)().Single()

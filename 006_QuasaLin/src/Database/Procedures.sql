@@ -262,7 +262,7 @@ END
 $$
 DROP PROCEDURE IF EXISTS TW_GetConfig;
 CREATE PROCEDURE TW_GetConfig(IN TWVer VARCHAR(32), IN CompId INT)
-COMMENT 'An agent''s configuration: Table its policies (its location''s, less its exceptions), Table1 ScreenConnect, Table2 blacklisted apps, Table3 USB pens, Table4 the AV scan override (no row without one), Table5 and Table6 firewall files, Table7 firewall rules, Table8 ransomware and isolation settings.'
+COMMENT 'An agent''s configuration: Table its policies (its location''s, less its exceptions), Table1 ScreenConnect, Table2 blacklisted apps, Table3 USB pens, Table4 the AV scan override (Nothing without one), Table5 and Table6 firewall files, Table7 firewall rules, Table8 ransomware and isolation settings.'
 BEGIN
   DECLARE LocId INT;
   DECLARE CliId INT;
@@ -330,8 +330,12 @@ BEGIN
   SELECT 'Nothing' AS ScInfo;
   SELECT 'Nothing' AS Badware;
   SELECT IFNULL(GROUP_CONCAT(PenId ORDER BY controlValueId), 'Nothing') AS Pens FROM plugin_tw_usbpens WHERE ClientId = CliId;
-  SELECT a.ProgLocation, a.ScanTemplate
-    FROM plugin_tw_avscanassignments s JOIN plugin_tw_avscan a ON a.controlValueId = s.avScanId WHERE s.LocationId = LocId;
+  IF EXISTS (SELECT 1 FROM plugin_tw_avscanassignments s JOIN plugin_tw_avscan a ON a.controlValueId = s.avScanId WHERE s.LocationId = LocId) THEN
+    SELECT a.ProgLocation, a.ScanTemplate
+      FROM plugin_tw_avscanassignments s JOIN plugin_tw_avscan a ON a.controlValueId = s.avScanId WHERE s.LocationId = LocId;
+  ELSE
+    SELECT 'Nothing' AS AvScan;
+  END IF;
   SELECT IFNULL(MAX(wksta_cfg), 'Nothing') AS WkstaCfg FROM plugin_tw_firewallcfg WHERE LocationId = LocId;
   SELECT IFNULL(MAX(server_cfg), 'Nothing') AS ServerCfg FROM plugin_tw_firewallcfg WHERE LocationId = LocId;
   SELECT 'Nothing' AS FwRules;

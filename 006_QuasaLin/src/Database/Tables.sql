@@ -202,7 +202,7 @@ CREATE TABLE IF NOT EXISTS plugin_tw_datevalues (
 );
 CREATE TABLE IF NOT EXISTS plugin_tw_properties (
   id INT NOT NULL DEFAULT 1 PRIMARY KEY,
-  XferKey TEXT NULL, SiteKeyI TEXT NULL, TempLog LONGTEXT NULL, UsbWallType VARCHAR(8) NULL, AltName VARCHAR(255) NULL,
+  XferKey TEXT NULL, SiteKeyI TEXT NULL DEFAULT '', TempLog LONGTEXT NULL, UsbWallType VARCHAR(8) NULL, AltName VARCHAR(255) NULL,
   MaintAelfTix VARCHAR(2) NULL, MaintMelcTix VARCHAR(2) NULL, MaintDeraTix VARCHAR(2) NULL, MaintEulrTix VARCHAR(2) NULL,
   RmCustomPath TEXT NULL, RmCustomName TEXT NULL, RmStaticPath TEXT NULL, IsolateTimeout VARCHAR(16) NULL,
   IsolateMsgTitle TEXT NULL, IsolateMsgBody TEXT NULL, IsolateRestoreTitle TEXT NULL, IsolateRestoreBody TEXT NULL, TWAdminNotice VARCHAR(64) NULL,
