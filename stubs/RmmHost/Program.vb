@@ -5,7 +5,7 @@
 '   RmmHost agent --computer N                                          an agent fetching its configuration
 '   RmmHost agent --computer N --command N [--parameters P]             an agent running a service command
 '   RmmHost agent --computer N --tray N [--message M]                   a message to a tray plug-in
-' Every role takes --plugin PATH (repeatable); the database is the RMMHOST_DB setting.
+' The agent role keeps running afterwards until Ctrl+C. Every role takes --plugin PATH (repeatable); the database is the RMMHOST_DB setting.
 Public Module Program
     Public Function Arg(args As String(), name As String, Optional fallback As String = Nothing) As String
         Dim i = Array.IndexOf(args, name)
@@ -59,33 +59,39 @@ Public Module Program
         Return 0
     End Function
 
+    ''' <summary>Does what the options ask, then keeps running, as the agent and its tray do, until Ctrl+C.</summary>
     Private Function RunAgent(host As HostServices, args As String()) As Integer
+        ' The agent service and its tray start every plug-in they load.
         For Each g In host.Plugins.All(Of IGatherProcess)()
             g.Initialize(host)
         Next
+        For Each svc In host.Plugins.All(Of ISvcCommand)()
+            svc.Initialize(host)
+        Next
+        For Each tray In host.Plugins.All(Of ITray)()
+            tray.Initialize(host)
+        Next
+        Dim errorLevel As Integer
         If Arg(args, "--command") IsNot Nothing Then
             Dim number = CInt(Arg(args, "--command"))
             Dim svc = host.Plugins.Find(Of ISvcCommand)(Function(s) s.CommandNumber = number)
-            svc.Initialize(host)
-            Dim errorLevel As Integer
             Console.WriteLine(svc.ExecuteCommand(Arg(args, "--parameters", String.Empty), errorLevel))
-            Return errorLevel
-        End If
-        If Arg(args, "--tray") IsNot Nothing Then
+        ElseIf Arg(args, "--tray") IsNot Nothing Then
             Dim number = CInt(Arg(args, "--tray"))
             Dim tray = host.Plugins.Find(Of ITray)(Function(t) t.CommandNumber = number)
-            tray.Initialize(host)
             Console.WriteLine(tray.MessageFromService(Arg(args, "--message", String.Empty)))
-            Return 0
-        End If
-        For Each configProcess In host.Plugins.All(Of IConfigProcess)()
-            configProcess.Initialize(host)
-            Dim data = configProcess.GetConfigData(host.AgentComputerId, Nothing)
-            For Each config In host.Plugins.All(Of IConfig)()
-                config.Initialize(host)
-                Console.WriteLine(config.Name & ": " & config.ProcessConfigData(data))
+        Else
+            For Each configProcess In host.Plugins.All(Of IConfigProcess)()
+                configProcess.Initialize(host)
+                Dim data = configProcess.GetConfigData(host.AgentComputerId, Nothing)
+                For Each config In host.Plugins.All(Of IConfig)()
+                    config.Initialize(host)
+                    Console.WriteLine(config.Name & ": " & config.ProcessConfigData(data))
+                Next
             Next
-        Next
-        Return 0
+        End If
+        Console.WriteLine("running as the agent; Ctrl+C stops")
+        Application.Run()
+        Return errorLevel
     End Function
 End Module
