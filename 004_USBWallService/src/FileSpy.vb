@@ -3,7 +3,8 @@ Imports System.IO
 ''' <summary>
 ''' Audits file transfers to removable drives: each file written to a ready removable drive is
 ''' logged with its time, the user and the target path, as the "USB Wall File Transfer Audit"
-''' lists them (TransferTimeDate, TransferUser, TransferTarget).
+''' lists them (TransferTimeDate, TransferUser, TransferTarget), and kept as UsbTransfers in the
+''' agent's store key until the agent plug-in sends them.
 ''' </summary>
 Public Class FileSpy
     Private ReadOnly Wall As New USBWall
@@ -46,7 +47,15 @@ Public Class FileSpy
         End SyncLock
     End Sub
 
+    ''' <summary>Logs the transfer and keeps it in the agent's store key, whose plug-in sends it to the server's audit.</summary>
     Private Sub FileTransferred(sender As Object, e As FileSystemEventArgs)
-        Wall.Log("File transfer: TransferTimeDate=" & Now.ToString("yyyy-MM-dd HH:mm:ss") & vbTab & "TransferUser=" & Environment.UserName & vbTab & "TransferTarget=" & e.FullPath)
+        Dim time = Now.ToString("yyyy-MM-dd HH:mm:ss")
+        Wall.Log("File transfer: TransferTimeDate=" & time & vbTab & "TransferUser=" & Environment.UserName & vbTab & "TransferTarget=" & e.FullPath)
+        SyncLock Watchers
+            Using store = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\LabTech\Plugins\ThirdWall\store")
+                store.SetValue("UsbTransfers", CStr(store.GetValue("UsbTransfers", String.Empty)) & "<Transfer><TransferTimeDate>" & time & "</TransferTimeDate><TransferUser>" &
+                               Security.SecurityElement.Escape(Environment.UserName) & "</TransferUser><TransferTarget>" & Security.SecurityElement.Escape(e.FullPath) & "</TransferTarget></Transfer>")
+            End Using
+        End SyncLock
     End Sub
 End Class

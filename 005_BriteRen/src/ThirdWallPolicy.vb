@@ -6,7 +6,8 @@ Imports Microsoft.Win32
 ''' <summary>
 ''' The agent's policy side: after each configuration from the server, PolicyCheck starts or stops
 ''' the parts that the configuration's fields ask for (ransomware monitor, logon audit, isolation
-''' keep-alive); and the AppData program survey that command 1064 runs.
+''' keep-alive) and sends USB Wall's file transfers; and the AppData program survey that command
+''' 1064 runs.
 ''' </summary>
 Public Class ThirdWallPolicy
     Private Shared ReadOnly LogonWatch As New LogonWatcher2
@@ -55,6 +56,17 @@ Public Class ThirdWallPolicy
             IsolationTimer = New TWTimer(60000, False) With {.AutoRestoreTime = TW_Isolate.GetAutoReleaseTime()}
             IsolationTimer.StartTimer()
         End If
+        SendUsbTransfers(host)
+    End Sub
+
+    ''' <summary>Sends the file transfers to pens that USB Wall keeps (UsbTransfers) to the server's audit, and clears those sent.</summary>
+    Private Shared Sub SendUsbTransfers(host As IServiceHost4)
+        Using store = Registry.LocalMachine.CreateSubKey("Software\LabTech\Plugins\ThirdWall\store")
+            Dim pending = CStr(store.GetValue("UsbTransfers", String.Empty))
+            If pending = String.Empty Then Return
+            host.IGatherProcessSendData(New NameValueCollection From {{"usb_to_add", pending.Replace("<", "|")}}, 1099)
+            store.SetValue("UsbTransfers", CStr(store.GetValue("UsbTransfers", String.Empty)).Substring(pending.Length))
+        End Using
     End Sub
 
     ''' <summary>

@@ -68,6 +68,27 @@ Public Class AgentTests
     End Sub
 
     <Fact>
+    Public Sub AFileWrittenToAPenReachesTheServersUsbAuditWithTheNextConfiguration()
+        Dim host = AgentHost()
+        Dim pen = Path.Combine(Path.GetTempPath(), "pen" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(pen)
+        Dim spy As New USBWallService.FileSpy
+        spy.WatchDrive(pen)
+        File.WriteAllText(Path.Combine(pen, "payroll.xlsx"), "figures")
+        Dim deadline = Date.Now.AddSeconds(10)
+        Do Until Store("UsbTransfers") <> "" OrElse Date.Now > deadline
+            Threading.Thread.Sleep(100)
+        Loop
+        Dim server As New QuasaLin.clsConfigGet
+        server.Initialize(host)
+        Dim config As New clsConfig
+        config.Initialize(host)
+        config.ProcessConfigData(server.GetConfigData(2, Nothing))
+        Assert.EndsWith("payroll.xlsx", host.GetSQL("SELECT TransferTarget FROM plugin_tw_usbvalues WHERE ComputerID = 2;"))
+        Assert.Equal("", Store("UsbTransfers"))
+    End Sub
+
+    <Fact>
     Public Sub TheTrayShowsTheServicesMessage()
         Dim tray As New TrayUserMessage
         tray.Initialize(AgentHost())
