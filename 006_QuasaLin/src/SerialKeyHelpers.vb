@@ -90,10 +90,8 @@ Public Class SerialKeyHelpers
                 MyProductType = "virgin"
                 Return
             End If
-            Dim productType As String = RequestProductType(host, licenseKey)
-            If productType <> String.Empty Then SaveTwProductType(host, productType)
-            Dim state As String = RequestAuthorizationToInstall(host, licenseKey, False)
-            If state <> String.Empty Then SaveTwLicenseState(host, state)
+            SaveTwProductType(host, RequestProductType(host, licenseKey))
+            SaveTwLicenseState(host, RequestAuthorizationToInstall(host, licenseKey, False))
             If WasLicenseUpdatedWithinGracePeriod(host) Then
                 MyProductType = GetTwProductTypeFromDb(host)
                 MyProductSubscriptionStatus = GetTwSubscriptionStatusFromDb(host)

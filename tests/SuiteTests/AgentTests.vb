@@ -20,6 +20,15 @@ Public Class AgentTests
         Return host
     End Function
 
+    ''' <summary>The agent of computer 2 takes its configuration from the server, as the agent service does.</summary>
+    Private Shared Function TakeConfiguration(host As RmmHost.HostServices) As Boolean
+        Dim server As New QuasaLin.clsConfigGet
+        server.Initialize(host)
+        Dim config As New clsConfig
+        config.Initialize(host)
+        Return config.ProcessConfigData(server.GetConfigData(2, Nothing))
+    End Function
+
     Private Shared Function Store(name As String) As String
         Using key = Registry.LocalMachine.OpenSubKey("Software\LabTech\Plugins\ThirdWall\store")
             Return Convert.ToString(key.GetValue(name))
@@ -31,11 +40,7 @@ Public Class AgentTests
         Dim host = AgentHost()
         host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnLogLogonEvents>1</field><field name=twnDisableRdp>1</field></Table>', 2);
                      UPDATE plugin_tw_properties SET IsolateMsgTitle = 'Isolated', IsolateMsgBody = 'Call the help desk';")
-        Dim server As New QuasaLin.clsConfigGet
-        server.Initialize(host)
-        Dim config As New clsConfig
-        config.Initialize(host)
-        Assert.True(config.ProcessConfigData(server.GetConfigData(2, Nothing)))
+        Assert.True(TakeConfiguration(host))
         Assert.Contains("<twnDisableRdp>1</twnDisableRdp>", Store("XMLDataConfig"))
         Assert.Equal("Isolated", Store("IsolateMsgTitle"))
         ' twnLogLogonEvents started the logon watcher, whose first run records when it looked.
@@ -48,12 +53,8 @@ Public Class AgentTests
         host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableRdp>1</field></Table>', 2);
                      INSERT INTO plugin_tw_avscan (displayName, ProgLocation, ScanTemplate) VALUES ('Defender quick', 'C:\\Program Files\\Windows Defender\\MpCmdRun.exe', '/Scan /Type 1');
                      INSERT INTO plugin_tw_avscanassignments (avScanId, LocationId) VALUES (LAST_INSERT_ID(), 2);")
-        Dim server As New QuasaLin.clsConfigGet
-        server.Initialize(host)
-        Dim config As New clsConfig
-        config.Initialize(host)
         Dim avCfg = Environment.ExpandEnvironmentVariables("%windir%\LTSvc\AVCfg.xml")
-        config.ProcessConfigData(server.GetConfigData(2, Nothing))
+        TakeConfiguration(host)
         Assert.Contains("<twnDisableRdp>1</twnDisableRdp>", Store("XMLDataConfig"))
         Assert.Matches("<ProgLocation>[^<]+</ProgLocation><ScanTemplate>[^<]+</ScanTemplate>", File.ReadAllText(avCfg))
 
@@ -63,7 +64,7 @@ Public Class AgentTests
             Raise(Find(Of TextBox)(screen, "TextBox27"), "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
             Find(Of Button)(screen, "Button10").PerformClick()
         End Using
-        config.ProcessConfigData(server.GetConfigData(2, Nothing))
+        TakeConfiguration(host)
         Assert.Equal("<NewDataSet><Table></Table></NewDataSet>", File.ReadAllText(avCfg))
     End Sub
 
@@ -79,11 +80,7 @@ Public Class AgentTests
         Do Until Store("UsbTransfers") <> "" OrElse Date.Now > deadline
             Threading.Thread.Sleep(100)
         Loop
-        Dim server As New QuasaLin.clsConfigGet
-        server.Initialize(host)
-        Dim config As New clsConfig
-        config.Initialize(host)
-        config.ProcessConfigData(server.GetConfigData(2, Nothing))
+        TakeConfiguration(host)
         Assert.EndsWith("payroll.xlsx", host.GetSQL("SELECT TransferTarget FROM plugin_tw_usbvalues WHERE ComputerID = 2;"))
         Assert.Equal("", Store("UsbTransfers"))
     End Sub

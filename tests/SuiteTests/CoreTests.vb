@@ -21,23 +21,20 @@ Public Class CoreTests
     <Fact>
     Public Sub AKeylessInstallIsVirginAndAsksOnceForAKeyThatTheRefusingServerDoesNotTake()
         Dim host = HostDatabase.Installed()
-        Using licence As New LicenceServer("http://localhost:8087/twls/"), prompt As New Timer With {.Interval = 50}
+        Dim prompts As Integer = 0, refusal As String = Nothing
+        Using licence As New LicenceServer("http://localhost:8087/twls/"),
+              prompt = KeepAnswering(Of LocationLicensingPopout)(Sub(p)
+                                                                     prompts += 1
+                                                                     p.TextLicenseKey.Text = "TW-KEY-1"
+                                                                     p.ButtonActivate.PerformClick()
+                                                                     refusal = p.LabelMessage.Text
+                                                                     p.ButtonLater.PerformClick()
+                                                                 End Sub)
             licence.Start()
             Dim tabs As New TabClass
             tabs.Initialize(host)
             Assert.Equal("virgin", Globals.MyProductType)
             Assert.Null(tabs.ClientInit(1))
-            Dim prompts As Integer = 0, refusal As String = Nothing
-            AddHandler prompt.Tick, Sub()
-                                        For Each p In Application.OpenForms.OfType(Of LocationLicensingPopout)().Where(Function(x) x.Visible).ToList()
-                                            prompts += 1
-                                            p.TextLicenseKey.Text = "TW-KEY-1"
-                                            p.ButtonActivate.PerformClick()
-                                            refusal = p.LabelMessage.Text
-                                            p.ButtonLater.PerformClick()
-                                        Next
-                                    End Sub
-            prompt.Start()
             Dim screen = tabs.LocationInit(2).Controls.OfType(Of ucLocationScreen)().Single()
             Using f = ShowOnForm(screen)
                 Assert.Equal(1, prompts)
@@ -56,9 +53,7 @@ Public Class CoreTests
         Dim answered = host.GetSQL("SELECT TWLicenseUpdated FROM plugin_tw_properties;")
         Using licence As New LicenceServer("http://localhost:8087/twls/")
             licence.Start()
-            Dim tabs As New TabClass
-            tabs.Initialize(host)
-            Using f = ShowOnForm(tabs.LocationInit(2).Controls.OfType(Of ucLocationScreen)().Single())
+            Using f = ShowOnForm(LocationScreenTests.OpenLocation(host, 2))
             End Using
             Assert.Equal("logon", Globals.MyProductType)
             Assert.Equal(answered, host.GetSQL("SELECT TWLicenseUpdated FROM plugin_tw_properties;"))

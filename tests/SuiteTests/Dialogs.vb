@@ -29,17 +29,25 @@ Public Module Dialogs
         Raise(target, "OnMouseClick", New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))
     End Sub
 
-    '''<summary>Until disposed, presses the button of every message box (and VB input box) that opens.</summary>
-    Public Function KeepAnswering(buttonText As String) As IDisposable
+    '''<summary>Until disposed, hands every visible form of the type to the answer, each time it is found open.</summary>
+    Public Function KeepAnswering(Of T As Form)(answer As Action(Of T)) As IDisposable
         Dim tick As New Timer With {.Interval = 50}
         AddHandler tick.Tick, Sub()
-                                  For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name <> "Form").ToList()
-                                      Dim b = f.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text.Replace("&", "") = buttonText)
-                                      If b IsNot Nothing Then b.PerformClick()
+                                  For Each f In Application.OpenForms.OfType(Of T)().Where(Function(x) x.Visible).ToList()
+                                      answer(f)
                                   Next
                               End Sub
         tick.Start()
         Return tick
+    End Function
+
+    '''<summary>Until disposed, presses the button of every message box (and VB input box) that opens.</summary>
+    Public Function KeepAnswering(buttonText As String) As IDisposable
+        Return KeepAnswering(Of Form)(Sub(f)
+                                          If f.GetType().Name = "Form" Then Return
+                                          Dim b = f.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text.Replace("&", "") = buttonText)
+                                          If b IsNot Nothing Then b.PerformClick()
+                                      End Sub)
     End Function
 
     Public Function Find(Of T As Control)(parent As Control, name As String) As T

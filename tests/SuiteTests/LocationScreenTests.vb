@@ -2,7 +2,7 @@ Imports BriteRen.Policy.Toggle.Control
 Imports QuasaLin
 
 Public Class LocationScreenTests
-    Private Shared Function OpenLocation(host As RmmHost.HostServices, locationId As Integer) As ucLocationScreen
+    Friend Shared Function OpenLocation(host As RmmHost.HostServices, locationId As Integer) As ucLocationScreen
         Dim tabs As New TabClass
         tabs.Initialize(host)
         Dim page = tabs.LocationInit(locationId)
