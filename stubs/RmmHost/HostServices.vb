@@ -19,6 +19,23 @@ Public Class HostServices
         Me.ConnectionString = connectionString
     End Sub
 
+    ''' <summary>Makes this host the agent of the computer, keeping its ID and LocationID where the agent does, and checks in.</summary>
+    Public Sub BecomeAgentOf(computerId As Integer)
+        AgentComputerId = computerId
+        Using key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\LabTech\Service")
+            key.SetValue("ID", computerId.ToString)
+            key.SetValue("LocationID", GetComputer(computerId).LocationID.ToString)
+        End Using
+        CheckIn()
+    End Sub
+
+    ''' <summary>Keeps the time of the agent's last successful check-in (LastSuccessStatus), as the agent does.</summary>
+    Public Sub CheckIn()
+        Using key = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("SOFTWARE\LabTech\Service")
+            key.SetValue("LastSuccessStatus", Date.Now.ToString("yyyy-MM-dd HH:mm:ss"))
+        End Using
+    End Sub
+
     ''' <summary>The database of the RMMHOST_DB setting, else the local one.</summary>
     Public Shared Function DefaultConnectionString() As String
         Dim setting = Environment.GetEnvironmentVariable("RMMHOST_DB")

@@ -5,7 +5,8 @@
 '   RmmHost agent --computer N                                          an agent fetching its configuration
 '   RmmHost agent --computer N --command N [--parameters P]             an agent running a service command
 '   RmmHost agent --computer N --tray N [--message M]                   a message to a tray plug-in
-' The agent role keeps running afterwards until Ctrl+C. Every role takes --plugin PATH (repeatable); the database is the RMMHOST_DB setting.
+' The agent role keeps its computer in the agent's registry key, checks in once a minute and keeps running until
+' Ctrl+C. Every role takes --plugin PATH (repeatable); the database is the RMMHOST_DB setting.
 Public Module Program
     Public Function Arg(args As String(), name As String, Optional fallback As String = Nothing) As String
         Dim i = Array.IndexOf(args, name)
@@ -17,7 +18,6 @@ Public Module Program
         For i As Integer = 0 To args.Length - 2
             If args(i) = "--plugin" Then host.Plugins.Load(IO.Path.GetFullPath(args(i + 1)))
         Next
-        host.AgentComputerId = CInt(Arg(args, "--computer", "0"))
         host.UserName = Arg(args, "--user", host.UserName)
         Return host
     End Function
@@ -61,6 +61,9 @@ Public Module Program
 
     ''' <summary>Does what the options ask, then keeps running, as the agent and its tray do, until Ctrl+C.</summary>
     Private Function RunAgent(host As HostServices, args As String()) As Integer
+        host.BecomeAgentOf(CInt(Arg(args, "--computer", "0")))
+        ' The agent checks in every few minutes; once a minute is enough here.
+        Dim checkIns As New Threading.Timer(Sub() host.CheckIn(), Nothing, 60000, 60000)
         ' The agent service and its tray start every plug-in they load.
         For Each g In host.Plugins.All(Of IGatherProcess)()
             g.Initialize(host)
@@ -83,6 +86,7 @@ Public Module Program
         Else
             For Each configProcess In host.Plugins.All(Of IConfigProcess)()
                 configProcess.Initialize(host)
+                host.CheckIn()
                 Dim data = configProcess.GetConfigData(host.AgentComputerId, Nothing)
                 For Each config In host.Plugins.All(Of IConfig)()
                     config.Initialize(host)
@@ -92,6 +96,7 @@ Public Module Program
         End If
         Console.WriteLine("running as the agent; Ctrl+C stops")
         Application.Run()
+        GC.KeepAlive(checkIns)
         Return errorLevel
     End Function
 End Module

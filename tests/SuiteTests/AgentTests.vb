@@ -4,14 +4,10 @@ Imports BriteRen.TWRansomMonitorService
 Imports Microsoft.Win32
 
 Public Class AgentTests
-    ''' <summary>The host on an installed database, as the agent of computer 2 (PC1, location 2) with the server's processor 1099.</summary>
-    Private Shared Function AgentHost() As RmmHost.HostServices
+    ''' <summary>The host on an installed database, as the agent of computer 2 (PC2, location 2) or another, with the server's processor 1099.</summary>
+    Private Shared Function AgentHost(Optional computerId As Integer = 2) As RmmHost.HostServices
         Dim host = HostDatabase.Installed()
-        host.AgentComputerId = 2
-        Using service = Registry.LocalMachine.CreateSubKey("SOFTWARE\LabTech\Service")
-            service.SetValue("ID", "2")
-            service.SetValue("LocationID", "2")
-        End Using
+        host.BecomeAgentOf(computerId)
         Registry.LocalMachine.DeleteSubKeyTree("Software\LabTech\Plugins\ThirdWall\store", False)
         Registry.LocalMachine.CreateSubKey("Software\LabTech\Plugins\ThirdWall\store").Dispose()
         Dim processor As New ProcessLogonEvents
@@ -99,11 +95,11 @@ Public Class AgentTests
 
     <Fact>
     Public Sub TheCanaryLaysBaitAndAChangedBaitReachesTheServerAsATicket()
-        Dim host = AgentHost()
+        Dim host = AgentHost(3)
         Dim alerts As New TWAlertService
         alerts.Initialize(host)
         host.Plugins.Instances.Add(alerts)
-        MonitorInit.RunCheck("2", "9", host)
+        MonitorInit.RunCheck(ThirdWallPolicy.GetLtId("Computer"), "9", host)
         Dim docs = Path.Combine(Path.GetTempPath(), "docs" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(docs)
         Dim canary As LabTech.Interfaces.ITray = New TraySetCanary
@@ -119,7 +115,8 @@ Public Class AgentTests
             Threading.Thread.Sleep(200)
             Application.DoEvents()
         Loop
-        Assert.Contains("Ransomware", host.GetSQL("SELECT Subject FROM tickets;"))
+        Assert.Contains("Ransomware", host.GetSQL("SELECT Subject FROM tickets WHERE ComputerID = 3;"))
+        Assert.Contains("(ComputerID: 3)", host.GetSQL("SELECT Data FROM ticketdata;"))
     End Sub
 
     <Fact>

@@ -78,7 +78,7 @@ Public Class CoreTests
     <Fact>
     Public Sub LogonEventsTheAgentGathersReachTheDatabase()
         Dim host = HostDatabase.Installed()
-        host.AgentComputerId = 2
+        host.BecomeAgentOf(2)
         Dim processor As New BriteRen.ProcessLogonEvents
         processor.Initialize(host)
         host.Plugins.Instances.Add(processor)
