@@ -5,7 +5,7 @@ Imports Microsoft.Win32
 
 Public Class AgentTests
     ''' <summary>The host on an installed database, as the agent of computer 2 (PC2, location 2) or another, with the server's processor 1099.</summary>
-    Private Shared Function AgentHost(Optional computerId As Integer = 2) As RmmHost.HostServices
+    Friend Shared Function AgentHost(Optional computerId As Integer = 2) As RmmHost.HostServices
         Dim host = HostDatabase.Installed()
         host.BecomeAgentOf(computerId)
         Registry.LocalMachine.DeleteSubKeyTree("Software\LabTech\Plugins\ThirdWall\store", False)

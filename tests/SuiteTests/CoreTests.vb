@@ -77,11 +77,7 @@ Public Class CoreTests
 
     <Fact>
     Public Sub LogonEventsTheAgentGathersReachTheDatabase()
-        Dim host = HostDatabase.Installed()
-        host.BecomeAgentOf(2)
-        Dim processor As New BriteRen.ProcessLogonEvents
-        processor.Initialize(host)
-        host.Plugins.Instances.Add(processor)
+        Dim host = AgentTests.AgentHost()
         Dim watcher As New BriteRen.LogonWatcher2
         watcher.InitializeLogonWatch("2", False, host)
         Dim events As New List(Of BriteRen.LogonDataXmit) From {
