@@ -288,11 +288,11 @@ MessageBoxButtons.OKCancel, MessageBoxIcon.Question)
 
 
     ''' <summary>
-    ''' This handles MouseClick, which arrives after the click has already toggled Checked, so
+    ''' This handles Click, raised for mouse and keyboard after the click has already toggled Checked, so
     ''' Checked is the new position, and cancelling has to put it back. Setting Checked from code
     ''' never reaches this handler.
     ''' </summary>
-    Private Sub CheckBoxPolicy_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxSwitch.MouseClick
+    Private Sub CheckBoxPolicy_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxSwitch.Click
         ' Result would be either ok or cancel.
         If CheckBoxSwitch.Checked Then
             ' If the switch is on, deal with prompts for exceptions
