@@ -145,8 +145,8 @@ Public Class ComputerPolicyException
             Me.ImageList1.Images.Add("on", My.Resources.comp_on)
 
             ' The name is read from Tag only here, at Load, so a name set later is not shown. It
-            ' goes into the RTF as is, so \, { and } in it are read as RTF control characters.
-            RichTextBox1.Rtf = "{\rtf1\ansi Block \b " & RichTextBox1.Tag.ToString & " \b0Policy.}"
+            ' goes into the RTF with \, { and } escaped so they show as plain text.
+            RichTextBox1.Rtf = "{\rtf1\ansi Block \b " & RichTextBox1.Tag.ToString.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}") & " \b0Policy.}"
 
             ' The box gets a new caret whenever it gains focus, so the handlers below hide it
             ' again.
@@ -319,11 +319,11 @@ Public Class ComputerPolicyException
         End Try
     End Function
     ''' <summary>
-    ''' Checked already holds the new value when MouseClick fires, because the click toggles the box
+    ''' Checked already holds the new value when Click fires, because the click toggles the box
     ''' first. Changes made from code raise CheckedChanged but never reach this handler, so they are
     ''' not confirmed.
     ''' </summary>
-    Private Sub CheckBoxPolicy_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxSwitch.MouseClick
+    Private Sub CheckBoxPolicy_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBoxSwitch.Click
         Try
             'The user is always asked to confirm an exception change. If the policy is not on the dB, the exception
             'is set to perm; otherwise the user chooses perm or temp.
@@ -366,8 +366,8 @@ Public Class ComputerPolicyException
                         ExceptionDateOnDB = Nothing
 
                     Else 'User selected either perm or temp
-                        ExceptionStateOnDB = promptResponse
                         ExceptionDateOnDB = Date.Now.ToString("MM/dd/yyyy")
+                        ExceptionStateOnDB = promptResponse
                         RaiseEvent UndoActionEvent(promptResponse) 'Either Temp or Perm.
 
 
