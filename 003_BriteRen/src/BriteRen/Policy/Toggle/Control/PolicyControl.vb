@@ -84,7 +84,7 @@ Public Class PolicyControl
     ''' </summary>
     Property ClickMe As Boolean
         Get
-            Return _ClickMe
+            Return CheckBox1.Checked
         End Get
         Set(value As Boolean)
             FlipSwitchToOn(value)
@@ -618,7 +618,7 @@ Public Class PolicyControl
 
             ' On in the database but switched off on screen. This exits before the associated text
             ' checks, so no placeholder description is shown.
-            If PolicyStateOnDB AndAlso PolicyStateOnScreen = False AndAlso _PolicyDateOnDB <> Nothing Then
+            If PolicyStateOnDB AndAlso PolicyStateOnScreen = False Then
                 PolicyStateDescription = PolicyDescriptionOffNotSaved
                 _PolicyDisplayColor = Color.Green
                 Exit Sub
@@ -854,15 +854,15 @@ Public Class PolicyControl
     End Function
 
     ''' <summary>
-    ''' Only the image changes; CheckBox1 stays enabled. Re-enabling shows the off image whatever
-    ''' the checked state, until the next CheckStateChanged repaints it.
+    ''' Only the image changes; CheckBox1 stays enabled. Re-enabling shows the on or off image
+    ''' that matches the checked state.
     ''' </summary>
     Private Sub toggleEnabledDisplay(buttonState As Boolean)
         Try
             If buttonState = True Then
                 CheckBox1.BackgroundImage = My.Resources.disabled
             Else
-                CheckBox1.BackgroundImage = My.Resources.off
+                CheckBox1.BackgroundImage = If(CheckBox1.Checked, My.Resources._on, My.Resources.off)
             End If
         Catch ex As Exception
             Console.WriteLine(System.Reflection.MethodBase.GetCurrentMethod().ToString() + " threw exception: " + ex.GetBaseException.ToString + "- " + ex.Message)
