@@ -57,7 +57,7 @@ Namespace VSIXProject1
     Private _ClickMe As Boolean = False
     Public Property ClickMe As Boolean
         Get
-            Return _ClickMe
+            Return CheckBox1.Checked
         End Get
         ' Defines behavior for when the property value is requested
 
@@ -885,7 +885,7 @@ Namespace VSIXProject1
             If buttonState = True Then
                 CheckBox1.BackgroundImage = My.Resources.disabled
             Else
-                CheckBox1.BackgroundImage = My.Resources.off
+                CheckBox1.BackgroundImage = If(CheckBox1.Checked, My.Resources._on, My.Resources.off)
             End If
 
         Catch ex As Exception
