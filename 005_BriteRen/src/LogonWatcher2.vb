@@ -93,7 +93,9 @@ Public Class LogonWatcher2
 
             ' If this key is missing, every run returns the sentinel. SetLastPollRuntime never
             ' creates the key, so the watcher would stay on the first-run path.
-            If Registry.LocalMachine.OpenSubKey(strSQL) Is Nothing Then
+            Dim TestKey As Microsoft.Win32.RegistryKey = Registry.LocalMachine.OpenSubKey(strSQL)
+            If TestKey IsNot Nothing Then TestKey.Close()
+            If TestKey Is Nothing Then
                 Return "12:00:00 AM"
             Else
                 Dim RegistryKey As Microsoft.Win32.RegistryKey
@@ -147,6 +149,7 @@ Public Class LogonWatcher2
                 Exit Sub
             End If
 
+            Dim RunStartTime As String = System.DateTime.Now.ToString("yyyy/MM/dd HH:mm:ss").ToString
             Dim StartQueryTime As String = ConvertStoredDtToXQueryGmtTime(LastKnownLogTime)
             Dim ListLogonData As New List(Of LogonDataXmit)
 
@@ -174,7 +177,7 @@ Public Class LogonWatcher2
             If String.IsNullOrEmpty(TransmitStatus) = False Then
                 ' The run time is stored only after a confirmed send. A failed or unrecognised
                 ' reply keeps the old time, so the next run queries the same window again.
-                If TransmitStatus = "1" Then SetLastPollRuntime(System.DateTime.Now.ToString("yyyy/MM/dd HH:mm:ss").ToString)
+                If TransmitStatus = "1" Then SetLastPollRuntime(RunStartTime)
             End If
             CheckExcessiveLogons(LastKnownLogTime)
         Catch ex As Exception
@@ -230,7 +233,7 @@ Public Class LogonWatcher2
             Dim queryString As String = "*[System[(EventID=4647 or EventID=4624 or EventID=4625 or EventID=4800 or EventID=4801)]] and *[System[TimeCreated[@SystemTime>'" + StartQueryTime + "']]]"
             Dim LogonWatchQuery As EventLogQuery = New EventLogQuery("Security", PathType.LogName, queryString)
 
-            Dim logReader As EventLogReader = New EventLogReader(LogonWatchQuery)
+            Using logReader As EventLogReader = New EventLogReader(LogonWatchQuery)
 
             ' These are the LogonType values kept for 4624 events. Type 3 is added only when
             ' network logons are requested.
@@ -332,8 +335,9 @@ Public Class LogonWatcher2
 
                             ' For logons and unlocks, an event is dropped if its ElevatedToken
                             ' equals "%%1842", unless the SID is an S-1-5- SID ending in -500. It
-                            ' is also dropped if its LogonProcessName does not contain USER32. If
-                            ' either field is absent, that test is skipped. Continue While also
+                            ' is also dropped if its LogonProcessName does not contain USER32,
+                            ' unless it is a type 3 logon. If either field is absent, that test is
+                            ' skipped. Continue While also
                             ' skips the unlock matching below.
                             If SubEventType = "4624" Or SubEventType = "4801" Then
                                 Dim IsAdmin As Boolean = False
@@ -351,7 +355,7 @@ Public Class LogonWatcher2
                                 End If
 
                                 Dim attributeData11 = From el In xDoc.<ev:EventData>.<ev:Data> Where el.@Name = "LogonProcessName" Select el
-                                If Not attributeData11.Value Is Nothing Then
+                                If Not attributeData11.Value Is Nothing AndAlso logevent_logontype <> "3" Then
                                     If Not attributeData11.Value.ToUpper.Contains("USER32") Then 'this is an auditfailure not involving User32.dll to shutdown process
                                         Continue While
                                     End If
@@ -410,6 +414,7 @@ Public Class LogonWatcher2
                     End If
                 End If
             End While
+            End Using
 
             If LogonData.Rows.Count > 0 Then
                 For Each r As DataRow In LogonData.Rows
@@ -433,7 +438,7 @@ Public Class LogonWatcher2
         Try
             Dim queryString As String = "*[System[(EventID=6008)]] and *[System[TimeCreated[@SystemTime>'" + StartQueryTime + "']]]"
             Dim unexpectedShutdownQuery As EventLogQuery = New EventLogQuery("System", PathType.LogName, queryString)
-            Dim unexpectedShutdownLogReader As EventLogReader = New EventLogReader(unexpectedShutdownQuery)
+            Using unexpectedShutdownLogReader As EventLogReader = New EventLogReader(unexpectedShutdownQuery)
             While unexpectedShutdownLogReader IsNot Nothing
                 Dim unexpectedShutdownEvent As EventRecord = unexpectedShutdownLogReader.ReadEvent()
                 If unexpectedShutdownEvent Is Nothing Then Exit While
@@ -457,6 +462,7 @@ Public Class LogonWatcher2
                     listShutdownEvents.Add(New LogonDataXmit With {.LogId = "0x0", .ScreenLock = "0", .Domain = "NTAUTHORITY", .User = "SYSTEM", .EventName = "Unexpected Shutdown", .Outcome = "Fail", .EventDate = formattedStartTime, .IPAddress = "0.0.0.0", .Additional = "Unexpected Shutdown"})
                 End If
             End While
+            End Using
         Catch ex As Exception
             Logevent([MethodBase].GetCurrentMethod.ToString & " threw exception: " & ex.GetBaseException.ToString & "- " & ex.Message)
             RunReturn = ex.GetBaseException.ToString
@@ -696,7 +702,9 @@ Public Class LogonWatcher2
         Try
             Dim strSQL As String = "Software\LabTech\Plugins\ThirdWall\store"
             Dim strIndex As String = "LogonMonitorLastInspect"
-            Registry.LocalMachine.OpenSubKey(strSQL, True).DeleteValue(strIndex, False)
+            Using UndoKey As RegistryKey = Registry.LocalMachine.OpenSubKey(strSQL, True)
+                UndoKey.DeleteValue(strIndex, False)
+            End Using
         Catch ex As Exception
             Logevent([MethodBase].GetCurrentMethod.ToString & " threw exception: " & ex.GetBaseException.ToString & "- " & ex.Message)
         End Try
