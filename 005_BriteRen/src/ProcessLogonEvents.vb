@@ -353,6 +353,7 @@ Public Class ProcessLogonEvents
                 Next
             Next
         Catch ex As Exception
+            Throw
         End Try
         Return allRows
     End Function
