@@ -18,6 +18,7 @@ Namespace TWRansomMonitorService
 #Region "Global Declarations"
         Private Shared _instance As MonitorInit
         Private Shared ReadOnly _lock As Object = New Object()
+        Private Shared ReadOnly _alertLock As Object = New Object()
         Protected Property IsSingleInstance As Boolean = True
         Private Shared aspHost As IServiceHost4
         Private Shared BriteRenRegistryKeyPath As String = "Software\LabTech\Plugins\ThirdWall\store"
@@ -178,7 +179,10 @@ Namespace TWRansomMonitorService
                 DocsHandlesCleared = False
             Catch ex As Exception
                 Logevent(System.Reflection.MethodBase.GetCurrentMethod().ToString() & " threw exception: " & ex.GetBaseException().ToString() & "- " & ex.Message)
+                UpdateMonitorTextReturn("The Ransomware Monitor encountered an error during setup: " & ex.Message)
             End Try
+            ' Old-style marks are replaced during the run above, so alerts are handled again from here on.
+            IsFirstRunAfterNewUpdate = False
             If String.IsNullOrEmpty(MonitorTextReturn) Then
                 UpdateMonitorTextReturn("Success")
             End If
@@ -299,17 +303,18 @@ Namespace TWRansomMonitorService
                 If Not String.IsNullOrEmpty(gCustomPath) OrElse (Not String.IsNullOrEmpty(gStaticPath) AndAlso AreStatic = True) Then
                     Dim blockRecursion As Boolean = False
                     Dim TargetFolder As DirectoryInfo = New DirectoryInfo(strPath)
-                    If TargetFolder.Name.ToLower = "c:\windows\" Then
+                    Dim TargetFolderPath As String = TargetFolder.FullName.TrimEnd("\"c).ToLower & "\"
+                    If TargetFolderPath = "c:\windows\" Then
                         blockRecursion = True
                         UpdateMonitorTextReturn("Skipping hiding folder 'C:\Windows'.")
                         Logevent("Not hiding %windir%")
                     End If
-                    If TargetFolder.Name.ToLower = "c:\program files\" Then
+                    If TargetFolderPath = "c:\program files\" Then
                         blockRecursion = True
                         UpdateMonitorTextReturn("Skipping hiding folder 'C:\Program Files'.")
                         Logevent("Not hiding %ProgramFiles%")
                     End If
-                    If TargetFolder.Name.ToLower = "c:\program files(x86)\" Then
+                    If TargetFolderPath = "c:\program files (x86)\" Then
                         blockRecursion = True
                         UpdateMonitorTextReturn("Skipping hiding folder 'C:\Program Files(x86)'.")
                         Logevent("Not hiding %ProgramFilesx86%")
@@ -337,15 +342,18 @@ Namespace TWRansomMonitorService
 
         Public Shared Sub SetTwmmStatus(strUserSid As String, StartupTime As String, Optional intCount As Integer = -99)
             Try
-                If Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath) Is Nothing Then
-                    Exit Sub
-                End If
+                Using ProbeKey As RegistryKey = Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath)
+                    If ProbeKey Is Nothing Then
+                        Exit Sub
+                    End If
+                End Using
 
                 Dim LabTechKey As RegistryKey = Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath, True)
                 ' In VB a string compared "= Nothing" is also true for an empty string. Passing
                 ' Nothing or "" deletes the mark rather than writing it.
                 If StartupTime = Nothing Then
                     LabTechKey.DeleteValue("TWMM:" & strUserSid, False)
+                    LabTechKey.Close()
                 ElseIf LabTechKey IsNot Nothing Then
                     ' Mark format is "<startup time>^<count>", stored under the value
                     ' "TWMM:<sid>".
@@ -366,9 +374,11 @@ Namespace TWRansomMonitorService
                 If strUserSid Is Nothing OrElse String.IsNullOrEmpty(strUserSid) Then
                     Return TwmmValueReturned
                 End If
-                If Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath) Is Nothing Then
-                    Return TwmmValueReturned
-                End If
+                Using ProbeKey As RegistryKey = Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath)
+                    If ProbeKey Is Nothing Then
+                        Return TwmmValueReturned
+                    End If
+                End Using
 
                 Dim LabTechKey As RegistryKey = Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath)
                 If LabTechKey IsNot Nothing Then
@@ -508,7 +518,7 @@ Namespace TWRansomMonitorService
                             Logevent("Found change in AlertOnDelete")
                         End If
                     Case "StaticPath"
-                        If gStaticPath <> strCurrentValue Then
+                        If gStaticPath <> Environment.ExpandEnvironmentVariables(strCurrentValue) Then
                             ' Environment variables in the static path are expanded before it is
                             ' stored.
                             gStaticPath = Environment.ExpandEnvironmentVariables(strCurrentValue)
@@ -573,9 +583,11 @@ Namespace TWRansomMonitorService
 
         Public Shared Sub ClearAllMarkers()
             Try
-                If Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath) Is Nothing Then
-                    Exit Sub
-                End If
+                Using ProbeKey As RegistryKey = Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath)
+                    If ProbeKey Is Nothing Then
+                        Exit Sub
+                    End If
+                End Using
 
                 Dim LabTechKey As RegistryKey = Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath, True)
                 Dim Values = LabTechKey.GetValueNames
@@ -652,10 +664,12 @@ Namespace TWRansomMonitorService
                     CurrentWatcher.EnableRaisingEvents = False
                 End If
                 If UpdateInPlace = True Then
-                    ' The watcher for this file type is turned off before the delete and rewrite,
-                    ' so this write is not taken as tampering. This method never turns it back on.
-                    ' The event handlers and ApplyHandlers do that.
-                    KillHandles(ConvertFilenameToId(FileNameAndType), False, False)
+                    ' A watcher still watching this file is turned off before the delete and
+                    ' rewrite, so this write is not taken as tampering, and it is turned back on at
+                    ' the end. A watcher already stopped by its event handler is left to that
+                    ' handler.
+                    CurrentWatcher = EnabledBaitWatcher(HomePath, FileNameAndType)
+                    If CurrentWatcher IsNot Nothing Then CurrentWatcher.EnableRaisingEvents = False
                     File.Delete(fileTarget)
                 End If
 
@@ -687,6 +701,16 @@ Namespace TWRansomMonitorService
             End If
 
         End Sub
+
+        Private Shared Function EnabledBaitWatcher(HomePath As String, FileNameAndType As String) As FileSystemWatcher
+            Dim Watchers() As FileSystemWatcher = {TW_FSW1_STATIC, TW_FSW2_STATIC, TW_FSW3_STATIC, TW_FSW4_STATIC, TW_FSW1_SYSTEM, TW_FSW2_SYSTEM, TW_FSW3_SYSTEM, TW_FSW4_SYSTEM}
+            For Each Watcher As FileSystemWatcher In Watchers
+                If Watcher.EnableRaisingEvents AndAlso String.Equals(Watcher.Filter, FileNameAndType, StringComparison.OrdinalIgnoreCase) AndAlso String.Equals(Watcher.Path.TrimEnd("\"c), HomePath.TrimEnd("\"c), StringComparison.OrdinalIgnoreCase) Then
+                    Return Watcher
+                End If
+            Next
+            Return Nothing
+        End Function
 
         ''' <summary>
         ''' UNC paths count as remote. Other paths count as local only when the root of their first
@@ -739,6 +763,7 @@ Namespace TWRansomMonitorService
         ''' otherwise recreates the bait.
         ''' </summary>
         Public Shared Sub FileChangeEvaluate(e As FileSystemEventArgs, AreStatic As Boolean)
+            SyncLock _alertLock
             Try
                 Logevent("SERVICE CAUGHT FILE EVENT " & e.ChangeType.ToString)
                 If e Is Nothing Then
@@ -789,6 +814,7 @@ Namespace TWRansomMonitorService
                     End Try
                 End If
             End Try
+            End SyncLock
 
         End Sub
 
@@ -836,10 +862,11 @@ Namespace TWRansomMonitorService
         End Function
 
         Public Shared Sub RunAlert(Optional parameters As Object = Nothing, Optional ltHost As IServiceHost4 = Nothing)
+            SyncLock _alertLock
             Try
                 Logevent("Executing Alert!")
-                ' Once an old-style mark has been seen, this flag stays True in this class, and
-                ' every alert returns here without action.
+                ' While a check run is replacing an old-style mark, this flag is True, and every
+                ' alert returns here without action.
                 If IsFirstRunAfterNewUpdate Then Exit Sub
                 aspHost.EnqueueCommand(73, Nothing)
                 ' When parameters are passed, they replace the stored action, template, file and
@@ -978,6 +1005,7 @@ Namespace TWRansomMonitorService
                                 server_Ltvpn.Add("send_ticket", ltvpnTickMsgDelim)
                                 aspHost.IGatherProcessSendData(server_Ltvpn, 1099)
                             End If
+                            Exit Sub
 
                         End If
                     Case "9"
@@ -1005,6 +1033,7 @@ Namespace TWRansomMonitorService
             Catch ex As Exception
                 Logevent(System.Reflection.MethodBase.GetCurrentMethod().ToString() & " threw exception: " & ex.GetBaseException().ToString() & "- " & ex.Message)
             End Try
+            End SyncLock
         End Sub
 
         Public Shared Sub StopVssService()
