@@ -34,18 +34,28 @@ Public Class TWTimer
             Const lastStatus As String = "LastSuccessStatus"
 
             'If Agent timestamp was within AutoRestoreTime number of minutes, good, it indicates a connection
-            Dim regKey As RegistryKey = Registry.LocalMachine.OpenSubKey(basekey)
+            Using regKey As RegistryKey = Registry.LocalMachine.OpenSubKey(basekey)
             If regKey IsNot Nothing Then
                 ' If the value cannot be converted, or the gap is too large for the Integer
-                ' seconds count below, the exception is only logged and isolation stays.
-                Dim lastSuccessTimestamp As Date = regKey.GetValue(lastStatus)
+                ' seconds count below, isolation is lifted as when the key cannot be read.
+                Dim currMin As Integer
+                Dim currentSeconds As Integer
+                Try
+                    Dim lastSuccessTimestamp As Date = regKey.GetValue(lastStatus)
 
-                ' Time difference = now - last good checkin pulse time
-                Dim timeDiff As TimeSpan = Date.Now - lastSuccessTimestamp
-                ' Integer conversion rounds: a 150-second gap is 2.5 minutes and is stored as 2.
-                Dim currMin As Integer = timeDiff.TotalMinutes
+                    ' Time difference = now - last good checkin pulse time
+                    Dim timeDiff As TimeSpan = Date.Now - lastSuccessTimestamp
+                    ' Integer conversion rounds: a 150-second gap is 2.5 minutes and is stored as 2.
+                    currMin = timeDiff.TotalMinutes
 
-                Dim currentSeconds As Integer = timeDiff.TotalSeconds
+                    currentSeconds = timeDiff.TotalSeconds
+                Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+                    Logevent("Timer can not read agent pulse-in time from registry. Auto-Restore Aborting Isolate")
+                    StopTimer()
+                    Logevent("Timer Stopped")
+                    TW_Isolate.DoIsolateUndo()
+                    Return
+                End Try
 
                 Logevent("Connection timeDiff: " & currMin.ToString() & ":" & currentSeconds.ToString())
                 Logevent("AutoRestore Time: " & AutoRestoreTime)
@@ -85,6 +95,7 @@ Public Class TWTimer
                 Logevent("Timer Stopped")
                 TW_Isolate.DoIsolateUndo()
             End If
+            End Using
         Catch ex As Exception
             Logevent(MethodBase.GetCurrentMethod.ToString & " threw exception: " & ex.GetBaseException.ToString & "- " & ex.Message)
         End Try
@@ -101,7 +112,7 @@ Public Class TWTimer
         Logevent("Stopping Timer")
         ' The timer is shared, so stopping it from any instance ends the check for all of them.
         AutoDisconnTimer.Enabled = False
-        AutoDisconnTimer.Close()
+        AutoDisconnTimer.Stop()
     End Sub
 
 End Class
