@@ -21,6 +21,7 @@ Public Class TraySetCanary
     Public IsFirstRunAfterNewUpdate As Boolean = False
     Public HaveDisposedHandlers As Boolean = False
     Private Shared LastTimeAlerted As DateTime? = Nothing
+    Private Shared ReadOnly AlertLock As New Object
 
     'monitor files
     Public WithEvents TraySystemWatcher1 As New System.IO.FileSystemWatcher
@@ -189,6 +190,7 @@ Public Class TraySetCanary
 
         Catch ex As Exception
             Logevent([MethodBase].GetCurrentMethod().ToString & " threw exception: " & ex.GetBaseException.ToString & "- " & ex.Message)
+            Throw
         End Try
     End Sub
 
@@ -319,7 +321,7 @@ Public Class TraySetCanary
                         CallServiceOps(e)
                     End If
                 Catch ex2 As Exception
-                    Logevent([MethodBase].GetCurrentMethod().ToString & " threw exception " & ex.GetBaseException.ToString & "- " & ex.Message)
+                    Logevent([MethodBase].GetCurrentMethod().ToString & " threw exception " & ex2.GetBaseException.ToString & "- " & ex2.Message)
                 End Try
             End If
         End Try
@@ -329,11 +331,12 @@ Public Class TraySetCanary
         Dim retVar As Object = Nothing
         Try
             Logevent("==Calling Service Ops==")
+            SyncLock AlertLock
             If LastTimeAlerted.HasValue Then
                 Dim elapsed = (DateTime.Now - LastTimeAlerted.Value)
                 ' Throttle: any alert within 10000 ms (10 s) of the last one is dropped.
                 ' LastTimeAlerted is Shared, so one window covers all four decoys.
-                If CInt(elapsed.TotalMilliseconds) < 10000 Then
+                If elapsed.TotalMilliseconds < 10000 Then
                     Logevent("Alert suppressed")
                     Return Nothing
                 End If
@@ -341,6 +344,7 @@ Public Class TraySetCanary
             ' The timestamp is set before the service call, so a call that throws still starts a
             ' new 10 s window.
             LastTimeAlerted = DateTime.Now
+            End SyncLock
             ' Payload order is action, template, full path, then the change type in lower case
             ' ("changed" or "deleted"). The service side reads the values by position.
             Dim myList As New List(Of Object)
