@@ -40,8 +40,8 @@ Public Class TrayUserMessage
         ' Parameters arrive as "title:::body"; empty pieces are dropped, so "a::::::b" still
         ' yields title "a" and body "b".
         Dim messages As String() = parameters.Split(New String() {":::"}, StringSplitOptions.RemoveEmptyEntries)
-        Dim strTitle As String = messages(0)
-        Dim strBody As String = messages(1)
+        Dim strTitle As String = If(messages.Length > 0, messages(0), String.Empty)
+        Dim strBody As String = If(messages.Length > 1, messages(1), String.Empty)
 
         If String.IsNullOrEmpty(strTitle) Then
             Logevent("No message title, aborting")
