@@ -150,6 +150,7 @@ Public Class clsConfig : Implements IConfig
                             ScinfoData += vbCrLf + "<" + ScData.ChildNodes(dataIndex).Name + ">" + ScData.ChildNodes(dataIndex).InnerText + "</" + ScData.ChildNodes(dataIndex).Name + ">"
                         Next
                         ScinfoData += "</Table>" & vbCrLf & "</NewDataSet>"
+                        ScinfoData = Replace(ScinfoData, "&", "&amp;")
                     Else
                         ' A "Nothing" section still overwrites the stored value with an empty
                         ' table, so earlier entries do not remain.
@@ -216,6 +217,7 @@ Public Class clsConfig : Implements IConfig
                             Next
                         Next
                         UsbData += "</Table>" & vbCrLf & "</NewDataSet>"
+                        UsbData = Replace(UsbData, "&", "&amp;")
                     Else
                         UsbData = "<NewDataSet><Table></Table></NewDataSet>"
                     End If
@@ -242,6 +244,7 @@ Public Class clsConfig : Implements IConfig
                             AvData += vbCrLf + "<" + AvScanner.ChildNodes(dataIndex).Name + ">" + AvScanner.ChildNodes(dataIndex).InnerText + "</" + AvScanner.ChildNodes(dataIndex).Name + ">"
                         Next
                         AvData += "</Table>" & vbCrLf & "</NewDataSet>"
+                        AvData = Replace(AvData, "&", "&amp;")
 
                     Else
                         AvData = "<NewDataSet><Table></Table></NewDataSet>"
@@ -255,7 +258,7 @@ Public Class clsConfig : Implements IConfig
                         System.IO.File.WriteAllText(AvCfgFile, AvData)
                     End If
                 End If
-            Catch ex As System.NullReferenceException
+            Catch ex As Exception
                 Logevent("ProcessConfigData-AVRegEntry threw exception: " + ex.GetBaseException().ToString() + "- " + ex.Message())
             End Try
 
@@ -293,7 +296,7 @@ Public Class clsConfig : Implements IConfig
                         Logevent("Workstation FW Config is Not a valid Base64 String...Will Not Process")
                     End If
                 End If
-            Catch ex As System.NullReferenceException
+            Catch ex As Exception
                 Logevent("ProcessConfigData-TWFWCfg threw exception: " + ex.GetBaseException().ToString() + "- " + ex.Message())
             End Try
 
@@ -377,6 +380,7 @@ Public Class clsConfig : Implements IConfig
 
                 Dim regKey As RegistryKey
                 regKey = Registry.LocalMachine.OpenSubKey("Software\LabTech\Plugins\ThirdWall\store", True)
+                Try
 
                 ' Item(0) is Nothing when a field is absent from Table8. The resulting
                 ' NullReferenceException goes to the catch below, and every field after it in this
@@ -473,6 +477,9 @@ Public Class clsConfig : Implements IConfig
                 ' This is reached only when all nine Table8 fields were processed.
                 regKey.Close()
                 regKey.Dispose()
+                Finally
+                    If Not regKey Is Nothing Then regKey.Close()
+                End Try
             Catch ex As Exception
                 Logevent("ProcessConfigData-TW Properties threw exception: " + ex.GetBaseException().ToString() + "- " + ex.Message())
             End Try
