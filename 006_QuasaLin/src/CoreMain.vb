@@ -166,10 +166,10 @@ Public Class ProcessRemCmdOutput
                     ElseIf data(sKey) = "embUnlock" Then
                         'จัดการให้ buttonStatusปุ่มในThird Wallเป็น "อย่าเปลี่ยนแปลงใดๆ" เมื่ออุปกรณ์ถูกปลดล็อค
                         aspHost.LogMessage("Users were unlocked")
-                    ElseIf sKey = "IsolateError" Then
-                        aspHost.LogMessage("Isolate iGather IsolateError")
-                        aspHost.SetSQL("UPDATE plugin_tw_ButtonStatus SET ButtonStat = 0 WHERE ButtonId = 1 AND ComputerId = " & computerId)
                     End If
+                ElseIf sKey = "IsolateError" Then
+                    aspHost.LogMessage("Isolate iGather IsolateError")
+                    aspHost.SetSQL("UPDATE plugin_tw_ButtonStatus SET ButtonStat = 0 WHERE ButtonId = 1 AND ComputerId = " & computerId)
                 End If
 
             Next
@@ -178,6 +178,7 @@ Public Class ProcessRemCmdOutput
         Catch ex As Exception
             ' Any exception stops the loop at the current key, but statements already sent to
             ' SetSQL are not undone.
+            aspHost?.LogMessage($"Plugin {Name} failed processing gathered data for computer: {computerId}: {ex.Message}")
             Return Nothing
         End Try
 

@@ -16,6 +16,8 @@ Public Class CoreTests
         Assert.Equal("3", host.GetSQL("SELECT ButtonStat FROM plugin_tw_buttonstatus WHERE ComputerId = 2;"))
         Assert.Equal("6", host.GetSQL("SELECT ButtonStat FROM plugin_tw_buttonstatus WHERE ComputerId = 3;"))
         Assert.Equal("0", host.GetSQL("SELECT ButtonStat FROM plugin_tw_buttonstatus WHERE ComputerId = 4;"))
+        processor.ProcessGatheredData(2, New NameValueCollection From {{"IsolateError", "1"}}, nothing_)
+        Assert.Equal("0", host.GetSQL("SELECT ButtonStat FROM plugin_tw_buttonstatus WHERE ComputerId = 2;"))
     End Sub
 
     <Fact>
