@@ -123,6 +123,7 @@ Public Class SvrOps
                 "DECLARE CompList1 CURSOR FOR" & vbNewLine &
                 "SELECT ComputerId FROM computers" & vbNewLine & CampClause.ToString & vbNewLine &
                 "And LocationId = " & LocationID.ToString & ";" & vbNewLine &
+                "DECLARE CONTINUE HANDLER FOR NOT FOUND SET done = 1;" & vbNewLine &
                 "DELETE FROM plugin_tw_tempexempts WHERE (LocationId = " & LocationID.ToString & " And PolicyIndex = " & PolicyID & ");" & vbNewLine &
                 "UPDATE plugin_tw_locationvalues SET " & strColumnName.ToString & " = '" & SafeCampValue & "' WHERE LocationID = '" & LocationID.ToString & "';" & vbNewLine &
                 "OPEN CompList1;" & vbNewLine &
