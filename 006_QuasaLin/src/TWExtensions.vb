@@ -76,10 +76,10 @@ Module TWExtensions
     ''' </summary>
     <System.Runtime.CompilerServices.Extension>
     Function Normalize(ByVal d As Decimal, ByVal trailingDigits As Integer) As Decimal
-        ' The custom format pads or rounds to exactly trailingDigits decimals, e.g. 1.5 with 2
-        ' gives 1.50 and 1.2345 with 2 gives 1.23. Format and parse both use the current culture.
+        ' The custom format pads to at least trailingDigits decimals and keeps any further
+        ' significant ones, e.g. 1.5 with 2 gives 1.50 and 1.2345 with 2 gives 1.2345. Format and parse both use the current culture.
         ' A negative count throws when building the zero string.
-        Return Decimal.Parse(String.Format("{0:0." & New String("0"c, trailingDigits) & "}", d.Normalize))
+        Return Decimal.Parse(String.Format("{0:0." & New String("0"c, trailingDigits) & New String("#"c, 28) & "}", d.Normalize))
     End Function
 
     ''' <summary>
