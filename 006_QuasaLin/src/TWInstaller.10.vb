@@ -193,15 +193,14 @@ Partial Public Class TWInstaller
                                                 Dim RV As New ucClientScreen(0, host)
                                                 'See if we have the key
                                                 Dim DeCryptstr As String = String.Empty
-                                                ' A value shorter than two characters throws here,
-                                                ' and the outer Catch then ends the whole run for
-                                                ' all remaining rows.
-                                                Dim LookupChar As String = PolicyValue.Substring(0, 2)
+                                                ' A value shorter than two characters has no prefix
+                                                ' and is passed to the decrypt as it is.
+                                                Dim LookupChar As String = If(PolicyValue.Length >= 2, PolicyValue.Substring(0, 2), String.Empty)
                                                 If LookupChar <> "0:" AndAlso LookupChar <> "1:" AndAlso LookupChar <> "2:" AndAlso LookupChar <> "3:" Then
                                                     'Should have LookupChar
                                                     LookupChar = String.Empty
                                                 End If
-                                                DeCryptstr = RV.TW_Decrypt(PolicyValue.Replace(LookupChar, String.Empty), True)
+                                                DeCryptstr = RV.TW_Decrypt(If(LookupChar = String.Empty, PolicyValue, PolicyValue.Replace(LookupChar, String.Empty)), True)
                                                 If String.IsNullOrEmpty(DeCryptstr) Then
                                                     Logevent("Doesn't decrypt, skipping")
                                                     ' This moves to the next child node, so this row is
@@ -233,7 +232,7 @@ Partial Public Class TWInstaller
                                             ' ones, so the SplitCount match is made against the
                                             ' original split position.
                                             For Each nstr As String In ProfileArray
-                                                If Not String.IsNullOrEmpty(nstr) Then
+                                                If Not String.IsNullOrEmpty(nstr) OrElse idx < ProfileArray.Length - 1 OrElse idx = SplitCount Then
                                                     If idx = SplitCount Then
                                                         ' Every kept field is followed by the delimiter, so
                                                         ' the rebuilt string always ends with "*|*".

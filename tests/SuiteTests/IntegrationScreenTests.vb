@@ -86,7 +86,7 @@ Public Class IntegrationScreenTests
         Dim host = HostDatabase.Installed()
         Dim cipher As New ucClientScreen(0, host)
         Dim legacy = cipher.TW_Encrypt("Adm1n-Pass!", String.Empty)
-        host.SetSQL("INSERT INTO plugin_tw_profiles (ProfileName, ProfileConfig) VALUES ('Office', '0*|*1:" & legacy & "*|*0*|*');")
+        host.SetSQL("INSERT INTO plugin_tw_profiles (ProfileName, ProfileConfig) VALUES ('Short', '0*|*x*|*0*|*'), ('Office', '0*|*1:" & legacy & "*|**|*0*|*');")
         Dim screen = OpenSystemTab(host)
         Using f = ShowOnForm(screen), answers = KeepAnswering("OK")
             ClickLink(Find(Of LinkLabel)(screen, "LinkUsbWall"))
@@ -95,7 +95,9 @@ Public Class IntegrationScreenTests
             Find(Of Button)(screen, "EnableFipsButton").PerformClick()
         End Using
         Assert.Equal("2", host.GetSQL("SELECT UsbWallType FROM plugin_tw_properties;"))
-        Dim stored = host.GetSQL("SELECT ProfileConfig FROM plugin_tw_profiles;").Split({"*|*"}, StringSplitOptions.None)(1)
+        Dim fields = host.GetSQL("SELECT ProfileConfig FROM plugin_tw_profiles WHERE ProfileName = 'Office';").Split({"*|*"}, StringSplitOptions.None)
+        Assert.Equal("", fields(2))
+        Dim stored = fields(1)
         Assert.StartsWith("1:", stored)
         Assert.NotEqual("1:" & legacy, stored)
         Using convert_ As New TWMath.TextConvert
