@@ -350,8 +350,8 @@ Partial Public Class TWInstaller
                 ' ProfileName and profileConfig non-null, because GetXml writes no element for a
                 ' null column.
                 For i As Integer = 0 To NodeList.Count - 1
-                    Dim name As String = NodeList.Item(i).InnerXml
-                    Dim config As String = ConfigList.Item(i).InnerXml
+                    Dim name As String = NodeList.Item(i).InnerText
+                    Dim config As String = ConfigList.Item(i).InnerText
                     ' Counts the "*|*" separators. Removing them shortens the string by 3 for each
                     ' one, so a config with 51 separators is 153 characters longer than its
                     ' stripped form and gives 51. Replace matches without overlap, so the
