@@ -91,11 +91,11 @@ Partial Public Class TWInstaller
                          guidname, guid
                          ))
                 ' VB compares a String with Nothing as the empty string, so an empty strName takes
-                ' the GUID path. Any other strName deletes by the fixed Name below and ignores
+                ' the GUID path. Any other strName deletes by that Name and ignores
                 ' guid.
                 If strName <> Nothing Then
-                    host.SetSQL(String.Format("DELETE FROM {0} WHERE `Name` = 'TW - Version Check';",
-                            tablename
+                    host.SetSQL(String.Format("DELETE FROM {0} WHERE `Name` = '{1}';",
+                            tablename, strName.Replace("\", "\\").Replace("'", "''")
                            ))
 
                 Else
@@ -227,8 +227,8 @@ Partial Public Class TWInstaller
             End If
             ' Unlike the remotecommands rows, this is a plain INSERT. Every call to
             ' InitializeReports attempts both links again.
-            CreateReportLink(host, "ThirdWall_Client_Audit_Report", TWMasterFolderID, My.Resources.GUID_Report_Logon_Audit)
-            CreateReportLink(host, "ThirdWall_Logon_Report", TWMasterFolderID, My.Resources.GUID_Report_Client_Audit)
+            CreateReportLink(host, "ThirdWall_Client_Audit_Report", TWMasterFolderID, My.Resources.GUID_Report_Client_Audit)
+            CreateReportLink(host, "ThirdWall_Logon_Report", TWMasterFolderID, My.Resources.GUID_Report_Logon_Audit)
 
         Catch ex As Exception
             Logevent(MethodBase.GetCurrentMethod.ToString & " threw exception: " & ex.GetBaseException.ToString & "- " & ex.Message)
