@@ -94,7 +94,7 @@ Partial Public Class TWInstaller
         "'Enable User Logon Reporting'," &
         "'Disable Guest Account'," &
         "'Disable Microsoft Accounts'))) " &
-        "GROUP BY `policyDisplayName`;" & vbCrLf & vbCrLf & vbCrLf &
+        "GROUP BY `clients`.`ClientID`,`policyDisplayName`;" & vbCrLf & vbCrLf & vbCrLf &
         "CREATE OR REPLACE VIEW `labtech`.`v_tw_getpolicyexceptions` " & vbCrLf &
         "AS " & vbCrLf &
         "SELECT " & vbCrLf &
@@ -226,8 +226,8 @@ Partial Public Class TWInstaller
 "                                                                                                                   FROM (`plugin_tw_loginreport` `logonorphan`" & vbCrLf &
 "                                                                                                                      JOIN `computers`" & vbCrLf &
 "                                                                                                                        ON ((`computers`.`ComputerID` = `logonorphan`.`ComputerID`)))" & vbCrLf &
-"                                                                                                                   GROUP BY `logonorphan`.`LockId`" & vbCrLf &
-"                                                                                                                   HAVING (`c` = 1))" & vbCrLf &
+"                                                                                                                   GROUP BY `logonorphan`.`ComputerID`,`logonorphan`.`LockId`" & vbCrLf &
+"                                                                                                                   HAVING ((`c` = 1) AND (`EventType` = 'logon')))" & vbCrLf &
 "ORDER BY `ComputerID`,`Domain`,`UserName`,`LogonTime`,`EventType`"
 
 #End Region
