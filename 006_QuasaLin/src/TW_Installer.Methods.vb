@@ -618,13 +618,13 @@ Partial Public Class TWInstaller
                         Dim eventName As String = String.Empty
 
                         'Proceeds to remove what we can
-                        executeAt = CStr(row("Execute at"))
+                        If Not row.IsNull("Execute at") Then executeAt = CStr(row("Execute at"))
                         eventName = CStr(row("Name"))
 
                         ' ParseExact throws when the Execute at text is not in this 12-hour
                         ' month/day/year form. The outer catch then ends the loop, and later
                         ' events are left unchanged.
-                        executeAtDateTime = DateTime.ParseExact(executeAt, "M/d/yyyy h:mm:ss tt", DateTimeFormatInfo.InvariantInfo)
+                        If Not String.IsNullOrEmpty(executeAt) Then executeAtDateTime = DateTime.ParseExact(executeAt, "M/d/yyyy h:mm:ss tt", DateTimeFormatInfo.InvariantInfo)
 
                         If String.IsNullOrEmpty(eventName) Then
                             Globals.Logevent("Name not found, skipping")
