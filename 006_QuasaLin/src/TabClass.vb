@@ -199,8 +199,13 @@ Public Class TabClass
             ' A throwaway control is built only to run UpdateLocationConfigs, and it is disposed
             ' straight after.
             Dim tmpClass As New ucClientScreen(ID, objHost)
-            tmpClass.UpdateLocationConfigs()
-            tmpClass.Dispose()
+            Try
+                tmpClass.UpdateLocationConfigs()
+            Catch ex As Exception
+                objHost.LogMessage("Plugin" & PluginName & " v" & CStr(2) & " commited an error in " & ex.TargetSite.Name & " " & ex.Message)
+            Finally
+                tmpClass.Dispose()
+            End Try
         End If
     End Sub
     Public Function LocationInit(ByVal ID As Integer) As TabPage Implements ITabs.LocationInit
