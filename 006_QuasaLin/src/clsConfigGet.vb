@@ -104,7 +104,7 @@ Public Class clsConfigGet
             ' call falls through to the empty table.
             configXML = DBAccess.ParameterizedQuery(sqlQuery).GetXml()
             configXML = EncryptConfigResults(configXML.ToString, "Table4")
-            If (configXML IsNot Nothing) Then
+            If (Not String.IsNullOrEmpty(configXML)) Then
                 Return configXML.ToString
             Else
                 Logevent("Failed to Retrieve Config From Database...Sending Empty Config")
