@@ -35,7 +35,7 @@ Public Class iCustomMenu_PluginMenuName
 
     Public ReadOnly Property MenuText As String Implements LabTech.Interfaces.ICustomMenu.MenuText
         Get
-            Return Nothing
+            Return "Undo Policy"
         End Get
     End Property
 
