@@ -376,7 +376,7 @@ Partial Public Class ucComputerScreen
 
                 If ButtId = 5 Then
                     If cmdOutput = "ERR" Then
-                        btnAppDataScan.Image = btnScreensaveImages.Images(4)
+                        btnAppDataScan.Image = btnAppDataScanImages.Images(4)
 
                     Else
                         btnAppDataScan.Image = btnAppDataScanImages.Images(0)
@@ -400,7 +400,7 @@ Partial Public Class ucComputerScreen
 
                 If ButtId = 8 Then
                     If cmdOutput = "ERR" Then
-                        btnResetPass.Image = btnLogImages.Images(4)
+                        btnResetPass.Image = btnResetImages.Images(4)
 
                     Else
                         btnResetPass.Image = btnResetImages.Images(0)
@@ -484,7 +484,8 @@ Partial Public Class ucComputerScreen
 
     Public Sub ucComputerScreen_unLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleDestroyed
         Try
-            For Each graphicSelect As Control In Me.Controls
+            For i As Integer = Me.Controls.Count - 1 To 0 Step -1
+                Dim graphicSelect As Control = Me.Controls(i)
                 graphicSelect.Dispose()
             Next
         Catch ex As Exception
