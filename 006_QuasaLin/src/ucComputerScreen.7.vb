@@ -43,6 +43,7 @@ Partial Public Class ucComputerScreen
             If LocalVersionInfo.ToString <> ServerVersion.ToString Then
                 'Version mismatch
                 Logevent(" - Version mismatch - ")
+                ReturnTrueOrFalse = False
                 ' Controls are locked before the modal message, so the panel stays locked however
                 ' the dialog is dismissed.
                 LockAllComputerScreenControls()
