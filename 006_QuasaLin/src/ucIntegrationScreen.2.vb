@@ -125,7 +125,7 @@ Partial Public Class ucIntegrationScreen
 
                 ' A row comes back only for an admin, and it holds the stored NAME. That is why
                 ' the result is compared with the unescaped name.
-                If objHost.GetSQL(String.Format(IsThirdWallAdminCommand)) = consoleUser Then
+                If objHost.GetSQL(IsThirdWallAdminCommand) = consoleUser Then
                     IsRunningAsThirdWallAdmin = True
                 End If
             End If
