@@ -107,7 +107,7 @@ Partial Public Class ucIntegrationScreen
             ' Make our best guess at what *should* be selected
             Dim strCurrentSelection As String = "0"                                                     ' Create a stringvariable to receive the current setting.
             Dim strTempString As String = ReadCurrentAlertTemplate(CurrentValue, strSelectorType)       ' Extract the current value from alerttemplate group 3541, if it's valid, apply it.
-            If strTempString IsNot Nothing Then strCurrentSelection = strTempString                     ' Read current value.
+            If Not String.IsNullOrEmpty(strTempString) Then strCurrentSelection = strTempString         ' Read current value.
 
             ' Write current setting to the screen
             If strCurrentSelection = "0" Then
@@ -127,8 +127,14 @@ Partial Public Class ucIntegrationScreen
                     CurrentValueLabel.Text = "All Third Wall Alerts are currently using the"
                 End If
                 ' The first name whose ID matches the stored value is shown.
-                ReportCategoryLabel.Text = TempList(0).ToString
-                ReportNameLabel.Text = ReportCategoryText
+                If TempList Is Nothing OrElse TempList.Count = 0 Then
+                    CurrentValueLabel.Text = "The assigned " & ReportCategoryText.TrimEnd("."c) & " no longer exists."
+                    ReportCategoryLabel.Text = Nothing
+                    ReportNameLabel.Text = Nothing
+                Else
+                    ReportCategoryLabel.Text = TempList(0).ToString
+                    ReportNameLabel.Text = ReportCategoryText
+                End If
             End If
 
         Catch ex As Exception
