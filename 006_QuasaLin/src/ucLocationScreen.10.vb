@@ -160,7 +160,7 @@ Partial Public Class ucLocationScreen
                             If PolicyControl44.PolicyExtraData2.Contains("AV scan") = True Then
                                 CheckBox44a.Checked = True
                             End If
-                            If PolicyControl44.PolicyExtraData2.Contains("Isolation") = True Then
+                            If PolicyControl44.PolicyExtraData2.Contains("Isolation") = True OrElse PolicyControl44.PolicyExtraData2.Contains("Isolate") = True Then
                                 CheckBox44b.Checked = True
                             End If
                             If PolicyControl44.PolicyExtraData2.Contains("Lockout") = True Then
@@ -171,6 +171,9 @@ Partial Public Class ucLocationScreen
                             End If
                             If PolicyControl44.PolicyExtraData2.Contains("ticket") = True Then
                                 RadioButton44e.Checked = True
+                            End If
+                            If PolicyControl44.PolicyExtraData2.Contains(". ") = True Then
+                                CheckBox44d.Checked = True
                             End If
 
                         Else
@@ -282,7 +285,7 @@ Partial Public Class ucLocationScreen
                             If PolicyControl44.associatedText2.Contains("AV scan") = True Then
                                 CheckBox44a.Checked = True
                             End If
-                            If PolicyControl44.associatedText2.Contains("Isolation") = True Then
+                            If PolicyControl44.associatedText2.Contains("Isolation") = True OrElse PolicyControl44.associatedText2.Contains("Isolate") = True Then
                                 CheckBox44b.Checked = True
                             End If
                             If PolicyControl44.associatedText2.Contains("Lockout") = True Then
@@ -320,6 +323,7 @@ Partial Public Class ucLocationScreen
                 CheckBox44c.Checked = False
                 RadioButton44d.Checked = False
                 RadioButton44e.Checked = False
+                CheckBox44d.Checked = False
 
                 PolicyControl44.associatedText1 = Nothing
                 PolicyControl44.associatedText2 = Nothing
@@ -330,7 +334,7 @@ Partial Public Class ucLocationScreen
             ' changed.
             Dim mySerialKeyHelpers As New SerialKeyHelpers
             mySerialKeyHelpers.PhoneErrorHome(objHost, "ucLocationScreen." & System.Reflection.MethodBase.GetCurrentMethod.ToString, ex.Message.ToString)
-            Logevent(System.Reflection.MethodBase.GetCurrentMethod.ToString + " threw exception: " + ex.GetBaseException.ToString + "- " + ex.Message + vbCrLf + "EDFSave: " + PolicyControl44.PolicyExtraData1.ToString)
+            Logevent(System.Reflection.MethodBase.GetCurrentMethod.ToString + " threw exception: " + ex.GetBaseException.ToString + "- " + ex.Message + vbCrLf + "EDFSave: " + Convert.ToString(PolicyControl44.PolicyExtraData1))
         End Try
     End Sub
 
