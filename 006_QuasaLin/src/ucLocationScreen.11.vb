@@ -68,7 +68,7 @@ Partial Public Class ucLocationScreen
                     End If
 
 
-                    If PolicyControl45.PolicyExtraData1.Length > 1 Then
+                    If PolicyControl45.PolicyExtraData1.Length = 2 Then
                         'There are at least 2 chars so we need to determine the first char...
                         Select Case PolicyControl45.PolicyExtraData1.Substring(0, 1)
                             Case "e", "f", "g", "h"
@@ -90,11 +90,14 @@ Partial Public Class ucLocationScreen
                         End Select
                     End If
 
-                    ' The second character becomes the action code. A value shorter than two
+                    ' For a code, the second character becomes the action code. A value shorter than two
                     ' characters makes Substring throw, which sends control to the Catch, so the
                     ' enabling of controls at the end does not run.
-                    PolicyControl45.PolicyExtraData1 = PolicyControl45.PolicyExtraData1.Substring(1, 1)
+                    If PolicyControl45.PolicyExtraData1.Length <= 2 Then
+                        PolicyControl45.PolicyExtraData1 = PolicyControl45.PolicyExtraData1.Substring(1, 1)
+                    End If
                     PolicyControl45.PolicyExtraData1 = PolicyControl45.PolicyExtraData1.Replace(Chr(9), vbNullString)
+                    PolicyControl45.PolicyExtraData1 = PolicyControl45.PolicyExtraData1.Replace(Chr(160), vbNullString)
 
                     ' Codes 1 to 7 are a bit mask over the checkboxes: 1 is CheckBox45a (disabled
                     ' VSS), 2 is CheckBox45b (network isolation) and 4 is CheckBox45c (AV scan).
@@ -202,7 +205,7 @@ Partial Public Class ucLocationScreen
                     If blnNBSPCharFound Then
                         'This is a policy with VSS isolation
                         CheckBox45f.Checked = True
-                        If Not PolicyControl45.PolicyExtraData1.Last.ToString = Chr(9) Then
+                        If Not PolicyControl45.PolicyExtraData1.Contains(Chr(160)) Then
                             PolicyControl45.PolicyExtraData1 = PolicyControl45.PolicyExtraData1.ToString & Chr(160)
                         End If
                     End If
