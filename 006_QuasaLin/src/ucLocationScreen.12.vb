@@ -65,7 +65,8 @@ Partial Public Class ucLocationScreen
                 Dim CurrentVal As String = objHost.GetSQL(cmdText.ToString).ToString
                 ' An empty result or "-9999" is treated as no Static Path assigned.
                 If CurrentVal = Nothing OrElse CurrentVal = "-9999" Then
-                    CheckBox45d.Checked = False
+                    CheckBox45f.Checked = False
+                    isolationDesired = False
                     MessageBox.Show("You may not enable this policy until a Static Path has been assigned.  Use the Integrations Screen in the Dashboard to assign one.", "ThirdWall Static Path Check", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
             End If
