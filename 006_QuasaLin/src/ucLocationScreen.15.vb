@@ -163,12 +163,15 @@ Partial Public Class ucLocationScreen
             Dim backupValue As String = Nothing
             doc1.LoadXml(TempExceptedPolicies)
             ' Enumerating the document yields its root, whose children are the Table rows;
-            ' each row overwrites backupValue, so only the last row's combined text is
-            ' returned.
+            ' only a row whose locationTableName equals policyColName sets backupValue, and
+            ' when several match the last one's combined text is returned.
             For Each xNode As Xml.XmlElement In doc1
                 Dim xmlItems As XmlNodeList = xNode.ChildNodes
                 For Each xmlItem In xmlItems
-                    backupValue = xmlItem.InnerText.ToString
+                    Dim rowName As XmlNode = CType(xmlItem, XmlNode).SelectSingleNode("locationTableName")
+                    If rowName IsNot Nothing AndAlso rowName.InnerText = policyColName Then
+                        backupValue = xmlItem.InnerText.ToString
+                    End If
                 Next
             Next
             Return backupValue
@@ -435,11 +438,11 @@ Partial Public Class ucLocationScreen
         Try
             ' The config XML goes inside double quotes, which is why SqlEscape also escapes
             ' double quotes; the dates below go inside single quotes.
-            objHost.GetDataSet(String.Format("CALL TW_SetLocationValues(""" & SqlEscape(PolicyConfigXML) & """, " & mLocationID & ");"))
+            objHost.GetDataSet("CALL TW_SetLocationValues(""" & SqlEscape(PolicyConfigXML) & """, " & mLocationID & ");")
             ' Dates are skipped only when the XML is exactly an empty Table with one vbNewLine
             ' inside; any other spacing still gets saved.
             If PolicyDatesXML <> "<Table>" & vbNewLine & "</Table>" Then
-                objHost.GetDataSet(String.Format("CALL TW_SetDateValues('" & SqlEscape(PolicyDatesXML) & "'," & mLocationID & ", 0);"))
+                objHost.GetDataSet("CALL TW_SetDateValues('" & SqlEscape(PolicyDatesXML) & "'," & mLocationID & ", 0);")
             End If
         Catch ex As Exception
             Logevent(Reflection.MethodBase.GetCurrentMethod.ToString & " threw exception: " & ex.GetBaseException.ToString & "- " & ex.Message)
