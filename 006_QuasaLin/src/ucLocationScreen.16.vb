@@ -24,15 +24,19 @@ Partial Public Class ucLocationScreen
                 Case 2
                     'commit import to client
                     Dim interlocked As Boolean = ApplyProfileToOthers("Client")
-                    ' The confirmation is shown only when ApplyProfileToOthers returns True, but
-                    ' the log entry below is written either way.
-                    If interlocked Then MessageBox.Show("The Profile has been applied to the Client.", "BriteRen Profile Assignment", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    WriteTwActionLog("Profile applied to Client.", False)
+                    ' The confirmation is shown, and the log entry written, only when
+                    ' ApplyProfileToOthers returns True.
+                    If interlocked Then
+                        MessageBox.Show("The Profile has been applied to the Client.", "BriteRen Profile Assignment", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        WriteTwActionLog("Profile applied to Client.", False)
+                    End If
                 Case 3
                     'commit import to all
                     Dim interlocked As Boolean = ApplyProfileToOthers("All")
-                    If interlocked Then MessageBox.Show("The Profile has been applied to All Agents.", "BriteRen Profile Assignment", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    WriteTwActionLog("Profile applied Globally.", False)
+                    If interlocked Then
+                        MessageBox.Show("The Profile has been applied to All Agents.", "BriteRen Profile Assignment", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        WriteTwActionLog("Profile applied Globally.", False)
+                    End If
             End Select
 
         Catch ex As Exception
@@ -104,6 +108,8 @@ Partial Public Class ucLocationScreen
             Dim ChosenProfile As String = ComboBox1.SelectedItem.ToString
 
             If doNothingText.Equals(ChosenProfile) Then
+                ProfilePreviewMode = False
+                SupressDependencyAlerts = False
                 Exit Sub
             End If
 
@@ -119,7 +125,7 @@ Partial Public Class ucLocationScreen
             'get matched profile config
             Dim CleanChosenProfileForQuery As String = ChosenProfile.Replace("\", "\\").Replace("'", "\'")
             profileConfig = Nothing
-            Using dsProfile As DataSet = objHost.GetDataSet(String.Format("CALL TW_GetProfileConfig('" & CleanChosenProfileForQuery & "');"))
+            Using dsProfile As DataSet = objHost.GetDataSet(String.Format("CALL TW_GetProfileConfig('{0}');", CleanChosenProfileForQuery))
                 If dsProfile IsNot Nothing Then
                     If dsProfile.Tables(0).Rows.Count > 0 Then
                         ' profileConfig receives the whole DataSet as XML. The string checks and
