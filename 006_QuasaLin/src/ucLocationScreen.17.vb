@@ -124,8 +124,8 @@ Partial Public Class ucLocationScreen
                 Exit Sub
             End If
 
-            ' The unescaped name is kept for the confirmation message. The SQL call, the combo
-            ' text and the action log get the quote-doubled form, for example O'Brien becomes
+            ' The unescaped name is kept for the combo text and the confirmation message. The SQL
+            ' call and the action log get the quote-doubled form, for example O'Brien becomes
             ' O''Brien.
             Dim originalProfileName As String = newProfileName
             newProfileName = newProfileName.Replace("'", "''")
@@ -135,7 +135,7 @@ Partial Public Class ucLocationScreen
 
             clearProfiles()
             getProfileNames()
-            ComboBox1.Text = newProfileName
+            ComboBox1.Text = originalProfileName
             UpdateProfileControls(1, Nothing)
 
             WriteTwActionLog("Created the \'" & newProfileName & "\' profile.", False)
@@ -234,7 +234,7 @@ Partial Public Class ucLocationScreen
                         Dim selectednode As String = currentValueXmlDoc.SelectSingleNode(SearchCriteria).InnerText
 
                         If ProfileNodeChild.InnerText.ToString = "0" Then
-                            mergedXmlDoc = mergedXmlDoc & "<" & ProfileNodeChild.Name.ToString & ">" & selectednode & "</" & ProfileNodeChild.Name.ToString & ">" & vbCrLf
+                            mergedXmlDoc = mergedXmlDoc & "<" & ProfileNodeChild.Name.ToString & ">" & selectednode.Replace("&", "&amp;").ToString & "</" & ProfileNodeChild.Name.ToString & ">" & vbCrLf
                         Else
                             'We need to decrypt the Admin Name and Password strings
                             If multiLocation = False AndAlso ProfileNodeChild.name.ToString = "twtLocalAdministratorNewName" AndAlso ProfileNodeChild.innertext.ToString <> "0" Then
