@@ -110,8 +110,12 @@ Partial Public Class ucLocationScreen
                 Dim firstLetter As String = isolateString.Substring(0, 1)
                 Dim secondLetter As String = isolateString.Substring(1, 1)
                 Dim leftovers As String = isolateString.Substring(2, isolateString.Length - 2)
-                ' This branch only checks controls and never clears them, so boxes checked by an
-                ' earlier value stay checked.
+                ' This branch clears the four checkboxes first, so boxes checked by an earlier
+                ' value do not stay checked.
+                CheckBox44a.Checked = False
+                CheckBox44b.Checked = False
+                CheckBox44c.Checked = False
+                CheckBox44d.Checked = False
                 If firstLetter = "1" Then
                     RadioButton44a.Checked = True
                 End If
@@ -471,7 +475,7 @@ Partial Public Class ucLocationScreen
                     ' each " is doubled; e.g. a"b becomes a""b.
                     strMergredLocationConfig = strMergredLocationConfig.Replace("\'", "''")
                     strMergredLocationConfig = strMergredLocationConfig.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote)
-                    objHost.GetDataSet(String.Format("CALL TW_SetLocationValues(" & ControlChars.Quote & strMergredLocationConfig & ControlChars.Quote & ", " & ASD.Key & ");"))
+                    objHost.GetDataSet("CALL TW_SetLocationValues(" & ControlChars.Quote & strMergredLocationConfig & ControlChars.Quote & ", " & ASD.Key & ");")
                     ' The date entries compare the location's config before the merge (ASD.Value)
                     ' with the merged one.
                     strMergedLocationDateConfig = BuildRemoteLocationDates(ASD.Key, ASD.Value, strAllRemoteLocationSettings(ASD.Key).ToString)
@@ -511,10 +515,12 @@ Partial Public Class ucLocationScreen
                     For Each n As Object In nl
                         If n.innertext.ToString <> "0" Then
                             Dim parentValue As String = Nothing
-                            ' A setting missing from the current config makes SelectSingleNode
-                            ' return Nothing and InnerText throw, which ends the scan at that
-                            ' setting.
-                            parentValue = xmlDoc.SelectSingleNode(String.Format("//NewDataSet/Table/" & n.name.ToString)).InnerText
+                            ' A setting missing from the current config leaves parentValue Nothing,
+                            ' so it counts as changed and the scan goes on.
+                            Dim parentNode As XmlNode = xmlDoc.SelectSingleNode(String.Format("//NewDataSet/Table/" & n.name.ToString))
+                            If Not parentNode Is Nothing Then
+                                parentValue = parentNode.InnerText
+                            End If
                             If n.innertext.ToString <> parentValue Then
                                 strAllLocationDates &= createDateNode(n.name.ToString)
                             End If
