@@ -38,7 +38,7 @@ Partial Public Class ucLocationScreen
             Logevent(System.Reflection.MethodInfo.GetCurrentMethod.ToString & " threw exception: " & ex.GetBaseException.ToString & "- " & ex.Message)
             Dim RepairBaseClass As New SerialKeyHelpers
             RepairBaseClass.PhoneErrorHome(objHost, "ucLocationScreen." & System.Reflection.MethodInfo.GetCurrentMethod.ToString, ex.Message.ToString)
-            Return sSQLCommand & "</table>"
+            Return sSQLCommand & "</Table>"
         End Try
 
         Return sSQLCommand & "</Table>"
