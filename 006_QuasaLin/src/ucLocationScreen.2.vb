@@ -108,6 +108,7 @@ Partial Public Class ucLocationScreen
             ' without throwing.
             btnSave.Image = My.Resources.save_white
         Catch ex As Exception
+            SupressDependencyAlerts = False
             Logevent(System.Reflection.MethodBase.GetCurrentMethod().ToString & " threw exception: " & ex.GetBaseException().ToString & "- " & ex.Message)
             Dim BriteRenError As New SerialKeyHelpers
             BriteRenError.PhoneErrorHome(objHost, "ucLocationScreen." & System.Reflection.MethodBase.GetCurrentMethod().ToString, ex.Message.ToString)
