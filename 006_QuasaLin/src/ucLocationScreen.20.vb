@@ -530,6 +530,7 @@ Partial Public Class ucLocationScreen
                         End If
                     End If
                     PolicyControl43.PolicyStateOnDB = boolEnabled
+                    If hasTempExcept Then disableSwitchForTempExcept(PolicyControl43, strPolicyAbvr)
 
                 Case "twnAlertExcessiveLogon"
 
