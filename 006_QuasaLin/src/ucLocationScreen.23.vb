@@ -198,10 +198,10 @@ Partial Public Class ucLocationScreen
         Logevent("Location getTempExceptCancel received: " & strSQL.ToString)
         Try
             '+ all except cancels start with "DELETE FROM"
-            Dim eCBegin = strSQL.IndexOf("DELETE FROM") - 1
+            Dim eCBegin = strSQL.IndexOf("DELETE FROM")
             ' The search starts at eCBegin, so an "OPEN" that appears before the DELETE is
             ' ignored.
-            Dim eCEnd = strSQL.IndexOf("OPEN", eCBegin) - 1
+            Dim eCEnd = strSQL.IndexOf("OPEN", eCBegin)
             exceptCancelStrip = strSQL.Substring(eCBegin, eCEnd - eCBegin)
         Catch ex As Exception
             Logevent(MethodBase.GetCurrentMethod().ToString & " threw exception: " & ex.GetBaseException.ToString & "- " & ex.Message)
