@@ -49,6 +49,7 @@ Partial Public Class ucLocationScreen
             End Using
 
             Dim ExtendedUndoLocationEvents As New List(Of String)
+            Dim undoTagsToClear As New List(Of String)
             Dim xmlDoc As System.Xml.XmlDocument
 
             If Not String.IsNullOrEmpty(xmlEventData) OrElse xmlEventData = "-9999" Then
@@ -97,6 +98,7 @@ Partial Public Class ucLocationScreen
             Dim changeAgentFirewall As Boolean = False
 
             'hide the profile clear button
+            Dim clearProfileWasVisible As Boolean = btnClearProfile.Visible
             btnClearProfile.Visible = False
 
             If Not MyProductType = "gold" And Not TextBox37b.Text = Nothing Then
@@ -105,8 +107,10 @@ Partial Public Class ucLocationScreen
 
             'Check for valid entries before saving
             If ValidateAllTextFields() = False Then
-                ' Exiting here leaves SupressDependencyAlerts True and the profile clear button
-                ' hidden; only a completed save resets the alerts flag.
+                ' Exiting here switches dependency alerts back on and restores the profile clear
+                ' button.
+                SupressDependencyAlerts = False
+                btnClearProfile.Visible = clearProfileWasVisible
                 Exit Sub
             End If
 
@@ -130,15 +134,13 @@ Partial Public Class ucLocationScreen
                             If Not polctl.PolicyStateOnScreen Then
                                 polState = "0"
                             End If
-                            ' String = Nothing is also True for an empty string. An empty
-                            ' associated text passes this test and also the Is Nothing test below,
-                            ' so the state becomes an empty string.
+                            ' String = Nothing is also True for an empty string, so a policy that
+                            ' is on with an empty associated text becomes "1".
                             If polctl.PolicyStateOnScreen And polctl.associatedText1 = Nothing Then
                                 polState = "1"
-                            End If
-                            If Not polctl.associatedText1 Is Nothing Then
-                                ' A non-Nothing associated text replaces the on/off code even when
-                                ' the policy is switched off.
+                            ElseIf Not polctl.associatedText1 Is Nothing Then
+                                ' Otherwise a non-Nothing associated text replaces the on/off code,
+                                ' even when the policy is switched off.
                                 polState = polctl.associatedText1
                             End If
 
@@ -442,11 +444,7 @@ Partial Public Class ucLocationScreen
                             ' on and has a pending undo event under its Tag.
                             If xmlEventData IsNot Nothing AndAlso polctl.Tag <> "3" AndAlso polctl.Tag <> "24" AndAlso polctl.Tag <> "46" AndAlso polctl.Tag <> "47" AndAlso polctl.Tag <> "49" AndAlso polctl.Tag <> "51" AndAlso polctl.PolicyStateOnScreen AndAlso ExtendedUndoLocationEvents.Contains(polctl.Tag) Then
                                 Logevent("Check ExtendedUndo found: " & polctl.Tag.ToString)
-                                If ModEvent(polctl.Tag.ToString, "xUndoDel", String.Empty, String.Empty, String.Empty, True, False) Then
-                                    Logevent("Cleared event: " & polctl.Tag.ToString)
-                                Else
-                                    Logevent("Failed to clear event: " & polctl.Tag.ToString)
-                                End If
+                                undoTagsToClear.Add(polctl.Tag.ToString)
                             End If
                         End If
 
@@ -507,6 +505,14 @@ Partial Public Class ucLocationScreen
 
             'Save new config and most recent date.
             saveConfig()
+
+            For Each undoTag As String In undoTagsToClear
+                If ModEvent(undoTag, "xUndoDel", String.Empty, String.Empty, String.Empty, True, False) Then
+                    Logevent("Cleared event: " & undoTag)
+                Else
+                    Logevent("Failed to clear event: " & undoTag)
+                End If
+            Next
 
             ' The firewall file is written only when its control reported a change during the
             ' loop, and after the policy config has already been saved.
@@ -591,8 +597,7 @@ Partial Public Class ucLocationScreen
             ' Resets the save button image after a completed save.
             btnSave.Image = My.Resources.save_white
 
-            ' Same reset as the stale-config path, and dependency alerts are switched back on only
-            ' here.
+            ' Same reset as the stale-config path, and dependency alerts are switched back on.
             ConfigLastSeen = Nothing
             DatesLastSeen = Nothing
             PolicyConfigXML = Nothing
