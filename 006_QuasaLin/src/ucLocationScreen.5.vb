@@ -84,7 +84,7 @@ Partial Public Class ucLocationScreen
 
                 'Need to do a final bit of housekepping
                 OverrideIdOnLoad = strSelectedAvDefinitionID.ToString
-                OverrideNameOnLoad = OverrideIdOnLoad.ToString
+                OverrideNameOnLoad = strUpdate
                 ' Choosing inherit clears both load markers, so the next save treats the location
                 ' as having no override.
                 If AvOverride0.Checked Then
@@ -137,17 +137,18 @@ Partial Public Class ucLocationScreen
                 Dim AdminNameStartString = "<twtLocalAdministratorNewName>"
                 Dim AdminNameEndString = "</twtLocalAdministratorNewName>"
                 ' InStr finds only the first occurrence, so only the first admin-name element is
-                ' masked. If the tag is absent, InStr returns 0, the Substring length goes
-                ' negative, and the catch below ends the call without writing a log row.
+                ' masked. If the tags are absent, InStr returns 0 and the XML is logged as it is.
                 Dim AdminNameStartStringIndex As Integer = InStr(gtesting, AdminNameStartString)
                 Dim AdminNameEndStringIndex As Integer = InStr(gtesting, AdminNameEndString)
-                Dim strPartOne As String = gtesting.Substring(0, AdminNameStartStringIndex - 2)
-                ' InStr is 1-based, so the end index minus one is the 0-based start of the closing
-                ' tag, and adding its 31-character length resumes just past it. For example, a
-                ' closing tag found at InStr 50 starts at offset 49, so the tail begins at offset
-                ' 80.
-                Dim strPartTwo As String = gtesting.Substring(AdminNameEndStringIndex + AdminNameEndString.Length - 1)
-                strPolicyXML = strPartOne + "<twtLocalAdministratorNewName>xxxxxx</twtLocalAdministratorNewName>" + strPartTwo
+                If AdminNameStartStringIndex > 0 AndAlso AdminNameEndStringIndex > AdminNameStartStringIndex Then
+                    Dim strPartOne As String = gtesting.Substring(0, AdminNameStartStringIndex - 1)
+                    ' InStr is 1-based, so the end index minus one is the 0-based start of the closing
+                    ' tag, and adding its 31-character length resumes just past it. For example, a
+                    ' closing tag found at InStr 50 starts at offset 49, so the tail begins at offset
+                    ' 80.
+                    Dim strPartTwo As String = gtesting.Substring(AdminNameEndStringIndex + AdminNameEndString.Length - 1)
+                    strPolicyXML = strPartOne + "<twtLocalAdministratorNewName>xxxxxx</twtLocalAdministratorNewName>" + strPartTwo
+                End If
             End If
 
 
@@ -356,7 +357,8 @@ Partial Public Class ucLocationScreen
                     If ProfilePreviewMode Then
                         'do nada.
                     Else
-                        TextBox1.Text = DecodeAdminNamePassword(PolicyControl1.PolicyExtraData1, False)
+                        TextBox1.Text = DecodeAdminNamePassword(PolicyControl1.associatedText1, False)
+                        AdminPerm = DecodeAdminNamePassword(PolicyControl1.associatedText1, True)
                         If AdminPerm = "1:" Then CheckBox1a.Checked = True
                         If AdminPerm = "2:" Then CheckBox1b.Checked = True
                         If AdminPerm = "3:" Then
@@ -462,7 +464,7 @@ Partial Public Class ucLocationScreen
             If CheckBox1a.Visible And CheckBox1a.Checked Then CheckBox2a.Checked = True
             If sender.checked Then
                 If ProfilePreviewMode Then
-                    If PolicyControl48.PolicyStateOnScreen And Not ProfilePreviewMode Then
+                    If PolicyControl48.PolicyStateOnScreen Then
                         If Not ValidateComplexPassword(PolicyControl2.associatedText1) Then
                             MessageBox.Show("You may not enable this policy until the assigned Local Administrator Password is using a complex password.", "BriteRen Dependency Check", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             PolicyControl2.ClickMe = False
@@ -470,8 +472,8 @@ Partial Public Class ucLocationScreen
                         End If
                     End If
 
-                    If PolicyControl4.PolicyStateOnScreen And Not ProfilePreviewMode Then
-                        If PolicyControl2.associatedText1.Length < TrackBar4.Value Then
+                    If PolicyControl4.PolicyStateOnScreen Then
+                        If Len(DecodeAdminNamePassword(PolicyControl2.associatedText1, False)) < TrackBar4.Value Then
                             MessageBox.Show("You may not enable this policy until the assigned Local Administrator Password length matches the location requirements.", "BriteRen Dependency Check", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             PolicyControl2.ClickMe = False
                             ProfileCantAssign = True
