@@ -180,16 +180,17 @@ Partial Public Class ucLocationScreen
 
                     If PolicyControl2.PolicyStateOnScreen = True Then
 
-                        ' PolicyControl2.associatedText1 includes the two-character status prefix.
-                        ' So "3:abcdef" has length 8 and passes a minimum of 8.
-                        If CInt(PolicyControl4.associatedText1) > PolicyControl2.associatedText1.Length Then
+                        ' PolicyControl2.associatedText1 includes the two-character status prefix,
+                        ' which is stripped before the length is compared.
+                        If CInt(PolicyControl4.associatedText1) > Len(DecodeAdminNamePassword(PolicyControl2.associatedText1, False)) Then
 
                             ' you are trying to enable policy but can't due to related data conflict...
                             MessageBox.Show("You may not enable this policy until the assigned Minimum Password Length is reduced to match the currently assigned Administrator Password.", "ThirdWall Dependency Check", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                            ' On conflict the password policy is switched off and
-                            ' ProfileCantAssign is set. The trackbar below is still set and shown.
-                            PolicyControl2.ClickMe = False
+                            ' On conflict this policy is switched off and
+                            ' ProfileCantAssign is set. The trackbar below is not set.
+                            PolicyControl4.ClickMe = False
                             ProfileCantAssign = True
+                            Exit Sub
 
                         End If
 
