@@ -56,6 +56,7 @@ Partial Public Class ucLocationScreen
                         Dim TimeAsDate As Date = Convert.ToDateTime(TimeString).ToShortTimeString
                         DateTimePicker26.Text = TimeAsDate
                     Else
+                        CheckBox26a.Checked = Not SelectedEvent.Contains("(or after)")
                         Dim InstanceName As String = Nothing
                         If SelectedEvent.Substring(0, 3) = "day" Then
                             RadioButton26a.Checked = True
@@ -115,7 +116,7 @@ Partial Public Class ucLocationScreen
                                 InstanceName = "month"
                             End If
                             If InstanceName IsNot Nothing Then
-                                Dim TimeString As String = SelectedEvent.Replace(InstanceName + " at (or after) ", "")
+                                Dim TimeString As String = SelectedEvent.Replace(InstanceName + " at (or after) ", "").Replace(InstanceName + " at ", "")
                                 Dim TimeAsDate As Date = Convert.ToDateTime(TimeString).ToShortTimeString
                                 DateTimePicker26.Text = TimeAsDate
                             Else
