@@ -234,7 +234,9 @@ Partial Public Class ucLocationScreen
                     PolicyControl31.associatedText1 = "."
                     CheckBox31.Checked = False
                 Else
-                    PolicyControl31.associatedText1 = " using configuration: " + PolicyControl31.PolicyExtraData1.ToString
+                    If Not PolicyControl31.associatedText1.StartsWith(" using configuration: ") Then
+                        PolicyControl31.associatedText1 = " using configuration: " + PolicyControl31.associatedText1
+                    End If
                     CheckBox31.Checked = True
                     ' PolicySaveClicked is set only on this path, where a configuration is already
                     ' pending in associatedText1.
