@@ -227,7 +227,7 @@ Partial Public Class TWInstaller
                                         Else
                                             'Magic happens
                                             Dim idx As Integer = 0
-                                            Dim newNsteing As String = String.Empty
+                                            Dim newProfileConfig As String = String.Empty
                                             ' idx advances for every split field, including empty
                                             ' ones, so the SplitCount match is made against the
                                             ' original split position.
@@ -236,9 +236,9 @@ Partial Public Class TWInstaller
                                                     If idx = SplitCount Then
                                                         ' Every kept field is followed by the delimiter, so
                                                         ' the rebuilt string always ends with "*|*".
-                                                        newNsteing = newNsteing.ToString() + ChangedString.ToString() + delim
+                                                        newProfileConfig = newProfileConfig.ToString() + ChangedString.ToString() + delim
                                                     Else
-                                                        newNsteing = newNsteing.ToString() + nstr.ToString() + delim
+                                                        newProfileConfig = newProfileConfig.ToString() + nstr.ToString() + delim
                                                     End If
                                                 End If
                                                 idx = idx + 1
@@ -253,13 +253,13 @@ Partial Public Class TWInstaller
                                                 ' and a target of 52 give missing 2, so three "0*|*"
                                                 ' fields are appended.
                                                 For mI As Integer = 0 To missing
-                                                    newNsteing = newNsteing & "0*|*"
+                                                    newProfileConfig = newProfileConfig & "0*|*"
                                                 Next
                                             End If
 
                                             ' Backslashes and single quotes are doubled so the
                                             ' profile text stays inside one SQL string literal.
-                                            Dim sUpdateSQL As String = "UPDATE plugin_tw_profiles SET ProfileConfig = '" + newNsteing.ToString().Replace("\", "\\").Replace("'", "''") + "' WHERE controlValueId = " + LastId.ToString() + ";"
+                                            Dim sUpdateSQL As String = "UPDATE plugin_tw_profiles SET ProfileConfig = '" + newProfileConfig.ToString().Replace("\", "\\").Replace("'", "''") + "' WHERE controlValueId = " + LastId.ToString() + ";"
                                             Logevent("UpdateProfileSQL: " + sUpdateSQL.ToString())
                                             host.SetSQL(sUpdateSQL.ToString())
                                             Logevent("Write done to: " + LastId.ToString())
