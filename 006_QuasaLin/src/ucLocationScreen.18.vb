@@ -468,14 +468,14 @@ Partial Public Class ucLocationScreen
                 btnSave_Click()
 
                 For Each ASD In strAllMergedLocation
-                    Dim strMergredLocationConfig As String
+                    Dim strMergedLocationConfig As String
                     Dim strMergedLocationDateConfig As String
-                    strMergredLocationConfig = ConvertConfigToUpdate(strAllRemoteLocationSettings(ASD.Key))
+                    strMergedLocationConfig = ConvertConfigToUpdate(strAllRemoteLocationSettings(ASD.Key))
                     ' The config is embedded in a double-quoted SQL literal, so \' becomes '' and
                     ' each " is doubled; e.g. a"b becomes a""b.
-                    strMergredLocationConfig = strMergredLocationConfig.Replace("\'", "''")
-                    strMergredLocationConfig = strMergredLocationConfig.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote)
-                    objHost.GetDataSet("CALL TW_SetLocationValues(" & ControlChars.Quote & strMergredLocationConfig & ControlChars.Quote & ", " & ASD.Key & ");")
+                    strMergedLocationConfig = strMergedLocationConfig.Replace("\'", "''")
+                    strMergedLocationConfig = strMergedLocationConfig.Replace(ControlChars.Quote, ControlChars.Quote & ControlChars.Quote)
+                    objHost.GetDataSet("CALL TW_SetLocationValues(" & ControlChars.Quote & strMergedLocationConfig & ControlChars.Quote & ", " & ASD.Key & ");")
                     ' The date entries compare the location's config before the merge (ASD.Value)
                     ' with the merged one.
                     strMergedLocationDateConfig = BuildRemoteLocationDates(ASD.Key, ASD.Value, strAllRemoteLocationSettings(ASD.Key).ToString)
@@ -498,13 +498,13 @@ Partial Public Class ucLocationScreen
     ''' node, while merged 0 adds none. On an exception the nodes gathered so far are still
     ''' returned, wrapped.
     ''' </summary>
-    Private Function BuildRemoteLocationDates(ByVal targetLocation As Integer, ByVal currentConfig As String, ByVal mergedConifg As String) As String
+    Private Function BuildRemoteLocationDates(ByVal targetLocation As Integer, ByVal currentConfig As String, ByVal mergedConfig As String) As String
         Dim strAllLocationDates As String = "<NewDataSet><Table>" & ControlChars.NewLine
         Try
             Dim xmlDoc As New XmlDocument
             Dim xmlDocNew As New XmlDocument
             xmlDoc.LoadXml(currentConfig)
-            xmlDocNew.LoadXml(mergedConifg)
+            xmlDocNew.LoadXml(mergedConfig)
             Dim nsmgr As New XmlNamespaceManager(xmlDocNew.NameTable)
             Dim nodelist As XmlNodeList
             nodelist = xmlDocNew.SelectNodes("/NewDataSet/Table", nsmgr)
