@@ -604,11 +604,11 @@ Partial Public Class TWInstaller
             Globals.Logevent("TABLE plugin_tw_tempexempts cleaned")
 
             ' First doing a show events lookup
-            Dim sqlDeletableEventsLookuup As String
+            Dim sqlDeletableEventsLookup As String
             ' Events are listed only after the scheduler is on, because rescheduled events run
             ' only while it is on.
-            sqlDeletableEventsLookuup = "SHOW EVENTS from labtech;"
-            Using ds As DataSet = host.GetDataSet(String.Format(sqlDeletableEventsLookuup))
+            sqlDeletableEventsLookup = "SHOW EVENTS from labtech;"
+            Using ds As DataSet = host.GetDataSet(String.Format(sqlDeletableEventsLookup))
                 If ds IsNot Nothing AndAlso ds.Tables(0).Rows.Count > 0 Then
                     Dim returnedEventData As DataTable = ds.Tables(0)
 
