@@ -356,7 +356,7 @@ Public Class SvrOps
             }
             DBAccess.ParameterizedNonQuery(CdLB)
 
-            Dim CampDeotion As String = "DELETE FROM plugin_tw_tempexempts WHERE (ComputerId = " & ComputerID.ToString & " AND PolicyIndex = " & PolicyID.ToString & ");" & vbNewLine &
+            Dim CombinedOps As String = "DELETE FROM plugin_tw_tempexempts WHERE (ComputerId = " & ComputerID.ToString & " AND PolicyIndex = " & PolicyID.ToString & ");" & vbNewLine &
             "UPDATE plugin_tw_computervalues SET " & strColumnName.ToString & " = '0' WHERE ComputerId = '" & ComputerID.ToString & "';" & vbNewLine &
             "DELETE FROM plugin_tw_datevalues WHERE ComputerId = " & ComputerID.ToString & " AND EventTarget = " & PolicyID.ToString & ";" & vbNewLine &
             "INSERT INTO commands (ComputerId, Command, Parameters, STATUS, Output) VALUES (" & ComputerID.ToString & ",'22','','0','');" & vbNewLine
@@ -366,7 +366,7 @@ Public Class SvrOps
                     " ON SCHEDULE AT CURRENT_TIMESTAMP + INTERVAL " & DelayLength.ToString & " MINUTE ON COMPLETION Not PRESERVE ENABLE" & vbNewLine &
                     "DO" & vbNewLine &
                      "BEGIN" & vbNewLine &
-                      CampDeotion.ToString & vbNewLine &
+                      CombinedOps.ToString & vbNewLine &
                      "END"
 
             'LT tech notes says global is preferred option.
