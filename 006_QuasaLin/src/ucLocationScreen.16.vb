@@ -23,17 +23,17 @@ Partial Public Class ucLocationScreen
                     MessageBox.Show("The Profile has been applied to the location.", "BriteRen Profile Assignment", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case 2
                     'commit import to client
-                    Dim interlocked As Boolean = ApplyProfileToOthers("Client")
+                    Dim profileApplied As Boolean = ApplyProfileToOthers("Client")
                     ' The confirmation is shown, and the log entry written, only when
                     ' ApplyProfileToOthers returns True.
-                    If interlocked Then
+                    If profileApplied Then
                         MessageBox.Show("The Profile has been applied to the Client.", "BriteRen Profile Assignment", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         WriteTwActionLog("Profile applied to Client.", False)
                     End If
                 Case 3
                     'commit import to all
-                    Dim interlocked As Boolean = ApplyProfileToOthers("All")
-                    If interlocked Then
+                    Dim profileApplied As Boolean = ApplyProfileToOthers("All")
+                    If profileApplied Then
                         MessageBox.Show("The Profile has been applied to All Agents.", "BriteRen Profile Assignment", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         WriteTwActionLog("Profile applied Globally.", False)
                     End If
