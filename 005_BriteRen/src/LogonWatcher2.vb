@@ -93,13 +93,10 @@ Public Class LogonWatcher2
 
             ' If this key is missing, every run returns the sentinel. SetLastPollRuntime never
             ' creates the key, so the watcher would stay on the first-run path.
-            Dim TestKey As Microsoft.Win32.RegistryKey = Registry.LocalMachine.OpenSubKey(strSQL)
-            If TestKey IsNot Nothing Then TestKey.Close()
-            If TestKey Is Nothing Then
+            Dim RegistryKey As Microsoft.Win32.RegistryKey = Registry.LocalMachine.OpenSubKey(strSQL)
+            If RegistryKey Is Nothing Then
                 Return "12:00:00 AM"
             Else
-                Dim RegistryKey As Microsoft.Win32.RegistryKey
-                RegistryKey = Registry.LocalMachine.OpenSubKey(strSQL)
                 ' The stored text is converted to DateTime here and back to a String on return,
                 ' using the en-US culture set by InitializeLogonWatch. A value written as
                 ' "yyyy/MM/dd HH:mm:ss" comes back in en-US general form, such as "2:30:00 PM"

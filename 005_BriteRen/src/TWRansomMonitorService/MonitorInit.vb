@@ -342,13 +342,10 @@ Namespace TWRansomMonitorService
 
         Public Shared Sub SetTwmmStatus(strUserSid As String, StartupTime As String, Optional intCount As Integer = -99)
             Try
-                Using ProbeKey As RegistryKey = Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath)
-                    If ProbeKey Is Nothing Then
-                        Exit Sub
-                    End If
-                End Using
-
                 Dim LabTechKey As RegistryKey = Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath, True)
+                If LabTechKey Is Nothing Then
+                    Exit Sub
+                End If
                 ' In VB a string compared "= Nothing" is also true for an empty string. Passing
                 ' Nothing or "" deletes the mark rather than writing it.
                 If StartupTime = Nothing Then
@@ -374,11 +371,6 @@ Namespace TWRansomMonitorService
                 If strUserSid Is Nothing OrElse String.IsNullOrEmpty(strUserSid) Then
                     Return TwmmValueReturned
                 End If
-                Using ProbeKey As RegistryKey = Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath)
-                    If ProbeKey Is Nothing Then
-                        Return TwmmValueReturned
-                    End If
-                End Using
 
                 Dim LabTechKey As RegistryKey = Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath)
                 If LabTechKey IsNot Nothing Then
@@ -583,13 +575,10 @@ Namespace TWRansomMonitorService
 
         Public Shared Sub ClearAllMarkers()
             Try
-                Using ProbeKey As RegistryKey = Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath)
-                    If ProbeKey Is Nothing Then
-                        Exit Sub
-                    End If
-                End Using
-
                 Dim LabTechKey As RegistryKey = Registry.LocalMachine.OpenSubKey(BriteRenRegistryKeyPath, True)
+                If LabTechKey Is Nothing Then
+                    Exit Sub
+                End If
                 Dim Values = LabTechKey.GetValueNames
                 ' Every value whose name starts with "TWMM:", in any case, is deleted. That covers
                 ' both the per-SID marks and the static-path mark.
