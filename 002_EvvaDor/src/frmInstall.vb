@@ -24,7 +24,6 @@ Public Class frmInstall
         Try 'Set up the UI here
             Resources = New ArrayList(Reflection.Assembly.GetExecutingAssembly.GetManifestResourceNames())
 
-            'Required VB fix for trusting Certs used on IPs 
             Dim frmLI As New frmLogIn1
             If frmLI.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
                 Application.Exit()
@@ -33,7 +32,7 @@ Public Class frmInstall
             Me.httpPass = frmLI.txtPassword.Text
             Me.httpUser = frmLI.txtUserName.Text
 
-            'Set the validation call back to accept a name mismatch in the event the config file contains an Ip address
+            'Set the validation call back, which accepts only a certificate without SSL errors
             Net.ServicePointManager.ServerCertificateValidationCallback = New _
             System.Net.Security.RemoteCertificateValidationCallback(AddressOf ValidateServerCertificate)
 
@@ -194,19 +193,9 @@ Public Class frmInstall
                                 cert As System.Security.Cryptography.X509Certificates.X509Certificate, _
                                 chain As System.Security.Cryptography.X509Certificates.X509Chain, _
                                 sslerror As System.Net.Security.SslPolicyErrors) As Boolean
-        ' Only two cases are accepted: no SSL errors at all, or a name mismatch alone. Any
-        ' combination with chain or availability errors is not equal to either value and returns
-        ' False.
+        ' Only a certificate with no SSL errors at all is accepted: a name mismatch, chain or
+        ' availability error returns False, also when the server is given as an IP address.
         If sslerror = System.Net.Security.SslPolicyErrors.None Then Return True
-        If sslerror = System.Net.Security.SslPolicyErrors.RemoteCertificateNameMismatch Then
-            Dim serverUri As Uri = Nothing
-            ' A name mismatch is accepted only when the configured server is an IPv4 or IPv6
-            ' literal.
-            If Uri.TryCreate(Me.httpServer, UriKind.Absolute, serverUri) AndAlso _
-                (serverUri.HostNameType = UriHostNameType.IPv4 OrElse serverUri.HostNameType = UriHostNameType.IPv6) Then
-                Return True
-            End If
-        End If
         Return False
     End Function
 

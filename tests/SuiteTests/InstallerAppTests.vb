@@ -4,9 +4,9 @@ Imports RmmHost
 
 Public Class InstallerAppTests
     ''' <summary>Starts frmInstall as the program does, logging in to the host's web service as admin.</summary>
-    Private Shared Function StartInstaller() As frmInstall
+    Private Shared Function StartInstaller(Optional serverUrl As String = "https://localhost") As frmInstall
         Answer(Of frmLogIn1)(Sub(login)
-                                 login.txtServer.Text = "https://localhost"
+                                 login.txtServer.Text = serverUrl
                                  login.txtUserName.Text = "admin"
                                  login.txtPassword.Text = "secret"
                                  login.btnOK.PerformClick()
@@ -71,6 +71,18 @@ Public Class InstallerAppTests
             Dim install = Find(Of Button)(form, "Button1")
             Assert.False(install.Enabled)
             Assert.Equal("Run on Server", install.Text)
+            form.Hide()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DoesNotSignInToAServerWhoseCertificateNamesAnotherHost()
+        Dim host = HostDatabase.Fresh()
+        host.SetSQL("UPDATE users SET Password = 'secret';")
+        Using server As New HostWebServer(host, "https://+:443/")
+            server.Start()
+            Dim form = StartInstaller("https://127.0.0.1")
+            Assert.Equal("EvvaDor", form.Text)
             form.Hide()
         End Using
     End Sub
