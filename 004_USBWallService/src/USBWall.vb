@@ -227,7 +227,7 @@ Public Class USBWall
                     Dim logicaldisksearcher = New ManagementObjectSearcher(logicaldiskquery)
 
                     For Each logicaldisk As ManagementObject In logicaldisksearcher.Get()
-                        strDriveLetter &= logicaldisk("Name") & ","
+                        If strDriveLetter = "" Then strDriveLetter = logicaldisk("Name")
                     Next
                 Next
 
@@ -464,7 +464,7 @@ Public Class USBWall
             If Not sysDriveLetter = driveletter Then 'Lets not disable the system drive. If that gets disabled, we are screwed
                 DriveDword = Driv(driveletter)
                 regStore = Registry.LocalMachine.OpenSubKey(path, True)
-                regStore.SetValue("NoViewOnDrive", DriveDword, RegistryValueKind.DWord)
+                regStore.SetValue("NoViewOnDrive", DriveDword Or CInt(regStore.GetValue("NoViewOnDrive", 0)), RegistryValueKind.DWord)
             Else
                 Log("System Drive Found: " & sysDriveLetter)
             End If
