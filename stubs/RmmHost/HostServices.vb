@@ -40,7 +40,7 @@ Public Class HostServices
     Public Shared Function DefaultConnectionString() As String
         Dim setting = Environment.GetEnvironmentVariable("RMMHOST_DB")
         If String.IsNullOrEmpty(setting) Then setting = "Server=localhost;User ID=rmm;Password=rmm;Database=labtech"
-        Return setting & ";AllowUserVariables=True;AllowZeroDateTime=True;ConvertZeroDateTime=True;TreatTinyAsBoolean=False"
+        Return setting & ";AllowUserVariables=True;ConvertZeroDateTime=True;TreatTinyAsBoolean=False"
     End Function
 
     Private Function Open() As MySqlConnection
@@ -70,13 +70,13 @@ Public Class HostServices
         End Using
     End Function
 
-    ''' <summary>The first value of the first row; "-9999" when there is no row or the query fails.</summary>
+    ''' <summary>The first value of the first row, as text in the current culture (a date as the nightly job reads it back); "-9999" when there is no row or the query fails.</summary>
     Public Function GetSQL(sql As String) As String Implements IControlCenter.GetSQL, IASPHost.GetSQL
         Try
             Using conn = Open(), cmd = Command(conn, sql)
                 Dim value = cmd.ExecuteScalar()
                 If value Is Nothing Then Return "-9999"
-                Return If(TypeOf value Is DBNull, String.Empty, Convert.ToString(value, Globalization.CultureInfo.InvariantCulture))
+                Return If(TypeOf value Is DBNull, String.Empty, Convert.ToString(value))
             End Using
         Catch ex As Exception
             LogMessage("GetSQL failed: " & ex.Message & " [" & sql & "]")
