@@ -90,4 +90,48 @@ Public Class CoreTests
         Assert.Equal("alice", host.GetSQL("SELECT UserName FROM plugin_tw_loginvalues WHERE ComputerID = 2 AND EventType = 'Logon';"))
         Assert.Equal("2026-12-14 08:00:00", host.GetSQL("SELECT DATE_FORMAT(EventDate, '%Y-%m-%d %H:%i:%s') FROM plugin_tw_loginvalues;"))
     End Sub
+
+    ''' <summary>Runs the nightly job in the culture of the host it is written for, whose dates it reads back as text.</summary>
+    Private Shared Sub RunNightlyJob(host As HostServices)
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Dim sync As New clsSync
+            sync.Initialize(host)
+            sync.Syncronize()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheNightlyJobPairsEachLogonWithTheLogoffThatEndsIt()
+        Dim host = HostDatabase.Installed()
+        Dim d = Date.Today.AddDays(-1).ToString("yyyy-MM-dd ")
+        Dim insert = "INSERT INTO plugin_tw_loginvalues (LoginID, ComputerID, Domain, UserName, EventType, EventDate, AddInfo) VALUES "
+        host.SetSQL(insert & "('0xA1', 2, 'ACME', 'alice', 'Logon', '" & d & "08:00', 'Successful Logon'), ('0xB1', 3, 'ACME', 'bob', 'Logon', '" & d & "08:05', 'Successful Logon'),
+            ('0xB2', 2, 'ACME', 'bob', 'Logon', '" & d & "09:10', 'Successful Logon'), ('0xB2', 2, 'ACME', 'bob', 'Locked', '" & d & "09:20', 'Computer Locked'),
+            ('0xC1', 3, 'ACME', 'carol', 'Logon', '" & d & "08:20', 'Successful Logon'),
+            ('0xC1', 3, 'ACME', 'carol', 'Locked', '" & d & "08:30', 'Computer Locked'), ('0xC1', 3, 'ACME', 'carol', 'Unlocked', '" & d & "08:40', 'Computer Unlocked'),
+            ('0xC2', 3, 'ACME', 'carol', 'Logon', '" & d & "08:50', 'Successful Logon'), ('0x0', 2, 'NTAUTHORITY', 'SYSTEM', 'Unexpected Shutdown', '" & d & "09:00', 'Unexpected Shutdown'),
+            ('0xD1', 3, 'ACME', 'dave', 'Logon', '" & d & "09:30', 'Successful Logon'), ('0xD1', 3, 'ACME', 'dave', 'Logoff', '" & d & "10:00', 'Successful Logout'),
+            ('0xE1', 2, 'ACME', 'erin', 'Logon', '" & d & "10:10', 'Successful Logon'), ('0xE1', 2, 'ACME', 'erin', 'Locked', '" & d & "10:20', 'Computer Locked'),
+            ('0xF1', 3, 'ACME', 'gina', 'Logon', '" & d & "10:40', 'Successful Logon'), ('0xF1', 3, 'ACME', 'gina', 'Logoff', '" & d & "10:50', NULL);")
+        RunNightlyJob(host)
+        ' The next night reads on from the last row read; erin's lock was read the night before.
+        host.SetSQL(insert & "('0xE2', 2, 'ACME', 'erin', 'Logon', '" & d & "11:00', 'Successful Logon'), ('0xE2', 2, 'ACME', 'erin', 'Logoff', '" & d & "12:00', 'Successful Logout');")
+        RunNightlyJob(host)
+        Dim loggedOff = Function(user As String) host.GetSQL("SELECT GROUP_CONCAT(DATE_FORMAT(LogOffTime, '%H:%i')) FROM plugin_tw_dailylogonreport WHERE UserName = '" & user & "' AND EventType = 'Logon';")
+        Assert.Equal("10:00", loggedOff("DAVE"))
+        ' An unexpected shutdown logs off each user of that computer who has a session there, and leaves the others' lock counts.
+        Assert.Equal("09:00", loggedOff("ALICE"))
+        Assert.Equal("0", host.GetSQL("SELECT LockId FROM plugin_tw_loginreport WHERE ComputerId = 2 AND UserName = 'BOB' AND EventType = 'Locked';"))
+        ' A logon after an unlock closes the session before it at the lock, under that session's id.
+        Assert.Equal("08:30", loggedOff("CAROL").Split(","c).Min())
+        Assert.Equal("1", host.GetSQL("SELECT COUNT(*) FROM plugin_tw_loginreport WHERE UserName = 'CAROL' AND EventType = 'Logoff' AND LoginID = LockId;"))
+        ' A logoff without further text is still a logoff.
+        Assert.Equal("10:50", loggedOff("GINA"))
+        ' A logon after a lock that is not read again is dropped and leaves the session open, which the logoff ends.
+        Assert.Equal("12:00", loggedOff("ERIN"))
+    End Sub
 End Class

@@ -396,14 +396,14 @@ END
 $$
 DROP PROCEDURE IF EXISTS TW_GetReportLastAction;
 CREATE PROCEDURE TW_GetReportLastAction(IN ActionType INT)
-COMMENT 'The logon report''s last state per user: 0 the last action, 1 the last logon or logoff with its date, 2 the last lock.'
+COMMENT 'The logon report''s last state per user: 0 the last action, 1 the last logon or logoff with its date and session id, 2 the last lock.'
 BEGIN
   IF ActionType = 0 THEN
     SELECT r.ComputerId, r.Domain, r.UserName, r.EventType FROM plugin_tw_loginreport r
       JOIN (SELECT ComputerId, Domain, UserName, MAX(EventDate) AS LastDate FROM plugin_tw_loginreport GROUP BY ComputerId, Domain, UserName) m
       ON m.ComputerId = r.ComputerId AND m.Domain <=> r.Domain AND m.UserName <=> r.UserName AND m.LastDate = r.EventDate;
   ELSEIF ActionType = 1 THEN
-    SELECT r.ComputerId, r.Domain, r.UserName, r.EventType, r.LoginID, r.EventDate FROM plugin_tw_loginreport r
+    SELECT r.ComputerId, r.Domain, r.UserName, r.EventType, r.EventDate, r.LockId FROM plugin_tw_loginreport r
       JOIN (SELECT ComputerId, Domain, UserName, MAX(EventDate) AS LastDate FROM plugin_tw_loginreport WHERE EventType IN ('Logon', 'Logoff') GROUP BY ComputerId, Domain, UserName) m
       ON m.ComputerId = r.ComputerId AND m.Domain <=> r.Domain AND m.UserName <=> r.UserName AND m.LastDate = r.EventDate
       WHERE r.EventType IN ('Logon', 'Logoff');

@@ -178,6 +178,9 @@ Namespace TWOvernightProcess
                                         Continue For
                                     End Try
 
+                                    ' Each user starts from their own stored login id and lock counter, or none.
+                                    LastLoginIdVal = String.Empty
+                                    LastLockIdVal = 0
                                     If ListLoginId.ContainsKey(UidComputerId & UidDomain & UidUser) Then
                                         LastLoginIdVal = ListLoginId(UidComputerId & UidDomain & UidUser)
                                     End If
@@ -302,7 +305,6 @@ Namespace TWOvernightProcess
                                                         Select Case StrType
                                                             Case "Logon"
                                                                 CurrentAppendId = (StrLoginId & LockIdAppend(4))
-                                                                UpdateDictionary("ListLoginId", StrComputerId & StrDomain & StrUser, CurrentAppendId)
                                                             Case "Logoff"
                                                                 If String.IsNullOrEmpty(LastLoginIdVal) Then
                                                                     Continue For
@@ -393,7 +395,7 @@ Namespace TWOvernightProcess
                                                                     ' The extra second keeps this Logoff from sharing a
                                                                     ' timestamp with the Locked row. For example, a lock
                                                                     ' at 9:15:30 PM gives a Logoff at 21:15:31.
-                                                                    WriteToAuditTable(StrLoginId, LastLoginIdVal, StrComputerId, StrDomain, StrUser, "Logoff", Make24Hour(LastLogoffDate, True).ToString(), "Successful Logout")
+                                                                    WriteToAuditTable(LastLoginIdVal, LastLoginIdVal, StrComputerId, StrDomain, StrUser, "Logoff", Make24Hour(LastLogoffDate, True).ToString(), "Successful Logout")
 
                                                                 Catch ex As Exception
                                                                     GotDate = True
@@ -412,6 +414,10 @@ Namespace TWOvernightProcess
                                                             UpdateDictionary("ListLockId", StrComputerId & StrDomain & StrUser, LastLockIdVal)
 
                                                         End If
+
+                                                        ' The new login id is kept once its Logon is written, so a dropped
+                                                        ' Logon leaves the session before it open under its own id.
+                                                        If StrType = "Logon" Then UpdateDictionary("ListLoginId", StrComputerId & StrDomain & StrUser, CurrentAppendId)
 
                                                     Else
                                                         If LogThisLine = True Then
@@ -548,9 +554,9 @@ Namespace TWOvernightProcess
 
         Private Sub WriteToAuditTable(strLoginId As String, strLockId As String, strComputerId As String, strDomain As String, strUser As String, strType As String, strDate As String, strAdditional As String)
             Try
-                ' If any field is empty, no row is written and nothing is reported. The caller's
-                ' dictionaries are still updated, even when only AddInfo is empty.
-                If String.IsNullOrEmpty(strLoginId) OrElse String.IsNullOrEmpty(strLockId) OrElse String.IsNullOrEmpty(strComputerId) OrElse String.IsNullOrEmpty(strDomain) OrElse String.IsNullOrEmpty(strUser) OrElse String.IsNullOrEmpty(strType) OrElse String.IsNullOrEmpty(strDate) OrElse String.IsNullOrEmpty(strAdditional) Then Exit Sub
+                ' If any field but AddInfo is empty, no row is written and nothing is reported. The
+                ' caller's dictionaries are still updated.
+                If String.IsNullOrEmpty(strLoginId) OrElse String.IsNullOrEmpty(strLockId) OrElse String.IsNullOrEmpty(strComputerId) OrElse String.IsNullOrEmpty(strDomain) OrElse String.IsNullOrEmpty(strUser) OrElse String.IsNullOrEmpty(strType) OrElse String.IsNullOrEmpty(strDate) Then Exit Sub
 
                 ' INSERT IGNORE turns rows rejected by the table into warnings instead of errors.
                 ' Outcome is always "Success".
