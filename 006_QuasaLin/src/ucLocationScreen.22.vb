@@ -185,124 +185,123 @@ Partial Public Class ucLocationScreen
                     Logevent("delayLength: " & tempLengthNum.ToString)
                     Logevent("modifiedAsc1: " & modifiedAsc1.ToString)
                     Logevent("TargetTypeID: " & TargetID.ToString)
-                    ' The raw display text in modifiedAsc1 is what ModEvent receives. The code
-                    ' mapping below runs only after it succeeds.
-                    If ModEvent(ColumnTWID.ToString, timeRightNow.ToString, tempLengthNum.ToString, modifiedAsc1.ToString, TargetID.ToString, False, False) Then
-                        ' Each check sees the result of the previous one, so a later match
-                        ' replaces an earlier code.
-                        If policyObject.associatedText1 IsNot Nothing Then
-                            modifiedAsc1 = policyObject.associatedText1.ToString
-                            If modifiedAsc1.ToUpper = "MSI" Then
-                                modifiedAsc1 = "1"
-                            End If
-                            If modifiedAsc1.ToLower = "unmanaged msi" Then
-                                modifiedAsc1 = "2"
-                            End If
-                            If modifiedAsc1.ToLower = "warned" Then
-                                modifiedAsc1 = "1"
-                            End If
-                            If modifiedAsc1.ToLower.Contains("required") Then
-                                modifiedAsc1 = "2"
-                            End If
-                            If modifiedAsc1 = "." Then
-                                modifiedAsc1 = "1"
-                            End If
-                            ' Any text containing "using" takes the stored PolicyExtraData1
-                            ' instead of a fixed code.
-                            If modifiedAsc1.ToLower.Contains("using") Then
-                                modifiedAsc1 = policyObject.PolicyExtraData1
-                            End If
-                            If policyObject.Name.tolower = "policycontrol53" Then
-                                If modifiedAsc1.ToLower = "workstations" Then
-                                    modifiedAsc1 = "1"
-                                End If
-                                If modifiedAsc1.ToLower = "servers" Then
-                                    modifiedAsc1 = "2"
-                                End If
-                                If modifiedAsc1.ToLower = "computers" Then
-                                    modifiedAsc1 = "3"
-                                End If
-                            End If
-                            If policyObject.Name.tolower = "policycontrol44" Then
-                                'Complex stuff here
-                                Dim thrown = PolicyControl44.associatedText1
-                                Dim action1 As String = PolicyControl44.associatedText2
-                                ' Example: "5 logon failures per hour" becomes "5hour", so num is
-                                ' "5" and durstring2 is "hour".
-                                Dim durstring = thrown.Replace(" logon failures per ", "")
-                                ' Int32.Parse throws when the text holds no digits, which drops
-                                ' into the Catch below. Leading zeros are lost, so "05 logon
-                                ' failures per hour" gives num "5", leaves "0hour" after the next
-                                ' Replace, and falls to Case Else.
-                                Dim num As String = int32.Parse(System.Text.RegularExpressions.Regex.Replace(durstring, "[^\d]", ""))
-                                Dim durstring2 = durstring.Replace(num, "")
-                                ' Stays "0" when the action text matches none of the phrases
-                                ' below. Each phrase is accepted with or without one trailing
-                                ' space.
-                                Dim acttype As String = 0
-                                If action1 = "run an AV scan." Or action1 = "run an AV scan. " Then
-                                    acttype = 1
-                                End If
-                                If action1 = "run network Isolation." Or action1 = "run network Isolation. " Then
-                                    acttype = 2
-                                End If
-                                If action1 = "run an AV scan and network Isolation." Or action1 = "run an AV scan and network Isolation. " Then
-                                    acttype = 3
-                                End If
-                                If action1 = "immediately shutdown." Or action1 = "immediately shutdown. " Then
-                                    acttype = 4
-                                End If
-                                If action1 = "generate an alert ticket." Or action1 = "generate an alert ticket. " Then
-                                    acttype = 5
-                                End If
-                                If action1 = "run Lockout." Or action1 = "run Lockout. " Then
-                                    acttype = 6
-                                End If
-                                If action1 = "run an AV scan and Lockout." Or action1 = "run an AV scan and Lockout. " Then
-                                    acttype = 7
-                                End If
-                                If action1 = "run network Isolation and Lockout." Or action1 = "run network Isolation and Lockout. " Then
-                                    acttype = 8
-                                End If
-                                If action1 = "run an AV scan, network Isolate and Lockout." Or action1 = "run an AV scan, network Isolate and Lockout. " Then
-                                    acttype = 9
-                                End If
-                                ' The first digit encodes the period and CheckBox44d:
-                                ' hour/day/week give 1/2/3 unchecked and 4/5/6 checked. It is
-                                ' followed by the action code and the count. For 10 per day with
-                                ' an AV scan and network Isolation and the box checked, the result
-                                ' is "5310". Any other period gives "0".
-                                Select Case durstring2
-                                    Case "hour"
-                                        If CheckBox44d.Checked = False Then
-                                            thrown = "1" & acttype & num
-                                        End If
-                                        If CheckBox44d.Checked = True Then
-                                            thrown = "4" & acttype & num
-                                        End If
-                                    Case "day"
-                                        If CheckBox44d.Checked = False Then
-                                            thrown = "2" & acttype & num
-                                        End If
-                                        If CheckBox44d.Checked = True Then
-                                            thrown = "5" & acttype & num
-                                        End If
-                                    Case "week"
-                                        If CheckBox44d.Checked = False Then
-                                            thrown = "3" & acttype & num
-                                        End If
-                                        If CheckBox44d.Checked = True Then
-                                            thrown = "6" & acttype & num
-                                        End If
-                                    Case Else
-                                        thrown = "0"
-                                End Select
-
-                                modifiedAsc1 = thrown
-                            End If
-                        Else
+                    ' Each check sees the result of the previous one, so a later match
+                    ' replaces an earlier code.
+                    If policyObject.associatedText1 IsNot Nothing Then
+                        modifiedAsc1 = policyObject.associatedText1.ToString
+                        If modifiedAsc1.ToUpper = "MSI" Then
                             modifiedAsc1 = "1"
                         End If
+                        If modifiedAsc1.ToLower = "unmanaged msi" Then
+                            modifiedAsc1 = "2"
+                        End If
+                        If modifiedAsc1.ToLower = "warned" Then
+                            modifiedAsc1 = "1"
+                        End If
+                        If modifiedAsc1.ToLower.Contains("required") Then
+                            modifiedAsc1 = "2"
+                        End If
+                        If modifiedAsc1 = "." Then
+                            modifiedAsc1 = "1"
+                        End If
+                        ' Any text containing "using" takes the stored PolicyExtraData1
+                        ' instead of a fixed code.
+                        If modifiedAsc1.ToLower.Contains("using") Then
+                            modifiedAsc1 = policyObject.PolicyExtraData1
+                        End If
+                        If policyObject.Name.tolower = "policycontrol53" Then
+                            If modifiedAsc1.ToLower = "workstations" Then
+                                modifiedAsc1 = "1"
+                            End If
+                            If modifiedAsc1.ToLower = "servers" Then
+                                modifiedAsc1 = "2"
+                            End If
+                            If modifiedAsc1.ToLower = "computers" Then
+                                modifiedAsc1 = "3"
+                            End If
+                        End If
+                        If policyObject.Name.tolower = "policycontrol44" Then
+                            'Complex stuff here
+                            Dim thrown = PolicyControl44.associatedText1
+                            Dim action1 As String = PolicyControl44.associatedText2
+                            ' Example: "5 logon failures per hour" becomes "5hour", so num is
+                            ' "5" and durstring2 is "hour".
+                            Dim durstring = thrown.Replace(" logon failures per ", "")
+                            ' Int32.Parse throws when the text holds no digits, which drops
+                            ' into the Catch below. Leading zeros are lost, so "05 logon
+                            ' failures per hour" gives num "5", leaves "0hour" after the next
+                            ' Replace, and falls to Case Else.
+                            Dim num As String = int32.Parse(System.Text.RegularExpressions.Regex.Replace(durstring, "[^\d]", ""))
+                            Dim durstring2 = durstring.Replace(num, "")
+                            ' Stays "0" when the action text matches none of the phrases
+                            ' below. Each phrase is accepted with or without one trailing
+                            ' space.
+                            Dim acttype As String = 0
+                            If action1 = "run an AV scan." Or action1 = "run an AV scan. " Then
+                                acttype = 1
+                            End If
+                            If action1 = "run network Isolation." Or action1 = "run network Isolation. " Then
+                                acttype = 2
+                            End If
+                            If action1 = "run an AV scan and network Isolation." Or action1 = "run an AV scan and network Isolation. " Then
+                                acttype = 3
+                            End If
+                            If action1 = "immediately shutdown." Or action1 = "immediately shutdown. " Then
+                                acttype = 4
+                            End If
+                            If action1 = "generate an alert ticket." Or action1 = "generate an alert ticket. " Then
+                                acttype = 5
+                            End If
+                            If action1 = "run Lockout." Or action1 = "run Lockout. " Then
+                                acttype = 6
+                            End If
+                            If action1 = "run an AV scan and Lockout." Or action1 = "run an AV scan and Lockout. " Then
+                                acttype = 7
+                            End If
+                            If action1 = "run network Isolation and Lockout." Or action1 = "run network Isolation and Lockout. " Then
+                                acttype = 8
+                            End If
+                            If action1 = "run an AV scan, network Isolate and Lockout." Or action1 = "run an AV scan, network Isolate and Lockout. " Then
+                                acttype = 9
+                            End If
+                            ' The first digit encodes the period and CheckBox44d:
+                            ' hour/day/week give 1/2/3 unchecked and 4/5/6 checked. It is
+                            ' followed by the action code and the count. For 10 per day with
+                            ' an AV scan and network Isolation and the box checked, the result
+                            ' is "5310". Any other period gives "0".
+                            Select Case durstring2
+                                Case "hour"
+                                    If CheckBox44d.Checked = False Then
+                                        thrown = "1" & acttype & num
+                                    End If
+                                    If CheckBox44d.Checked = True Then
+                                        thrown = "4" & acttype & num
+                                    End If
+                                Case "day"
+                                    If CheckBox44d.Checked = False Then
+                                        thrown = "2" & acttype & num
+                                    End If
+                                    If CheckBox44d.Checked = True Then
+                                        thrown = "5" & acttype & num
+                                    End If
+                                Case "week"
+                                    If CheckBox44d.Checked = False Then
+                                        thrown = "3" & acttype & num
+                                    End If
+                                    If CheckBox44d.Checked = True Then
+                                        thrown = "6" & acttype & num
+                                    End If
+                                Case Else
+                                    thrown = "0"
+                            End Select
+
+                            modifiedAsc1 = thrown
+                        End If
+                    Else
+                        modifiedAsc1 = "1"
+                    End If
+                    ' ModEvent receives the policy's stored code, so a parse error above sends nothing.
+                    If ModEvent(ColumnTWID.ToString, timeRightNow.ToString, tempLengthNum.ToString, modifiedAsc1.ToString, TargetID.ToString, False, False) Then
                         ' Local state is marked as in temp block only after ModEvent succeeded. On
                         ' failure nothing is transmitted or locked.
                         policyObject.PolicyTempBlockStartTime = timeRightNow

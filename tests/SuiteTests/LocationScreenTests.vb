@@ -88,4 +88,28 @@ Public Class LocationScreenTests
         End Using
         Assert.Equal("1", host.GetSQL("SELECT twnDisableRdp FROM plugin_tw_locationvalues WHERE LocationId = 3;"))
     End Sub
+
+    <Fact>
+    Public Sub ATemporaryExceptionLiftsThePolicyAndSetsItsOwnValueBackWhenItEnds()
+        Dim host = HostDatabase.Lapsed()
+        host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableRdp>1</field></Table>', 2); CALL TW_SetDateValues('<Table><field name=EventTarget>twnDisableRdp</field></Table>', 2, 0);")
+        Dim processor As New CallbackProcessor.TWCallBackProc
+        processor.Initialize(host)
+        host.Plugins.Instances.Add(processor)
+        SvrOps.Rekey(host)
+        Dim screen = OpenLocation(host, 2)
+        Using server As New RmmHost.HostWebServer(host, "https://+:443/"), f = ShowOnForm(screen), answers = KeepAnswering("OK")
+            server.Start()
+            ' RDP is restricted on workstations; servers are ticked too, which is the code 3.
+            UserClick(Find(Of CheckBox)(screen, "CheckBox53b"))
+            Answer(Of UndoPrompt)(Sub(p)
+                                      Find(Of RadioButton)(p, "RadioButton2").Checked = True
+                                      Find(Of Button)(p, "Button3").PerformClick()
+                                  End Sub)
+            Dim rdp = AllControls(screen).OfType(Of PolicyControl)().Single(Function(p) p.PolicyDBTableName = "twnDisableRdp")
+            ClickLink(Find(Of LinkLabel)(rdp, "UndoButton"))
+        End Using
+        Assert.Equal("*UNDO*", host.GetSQL("SELECT twnDisableRdp FROM plugin_tw_locationvalues WHERE LocationId = 2;"))
+        Assert.Contains("twnDisableRdp = '3'", host.GetSQL("SELECT EVENT_DEFINITION FROM information_schema.EVENTS WHERE EVENT_NAME LIKE 'TW_EXTENDED_UNDO_OPERATION_2.%';"))
+    End Sub
 End Class
