@@ -252,7 +252,7 @@ Partial Public Class ucLocationScreen
                             If selectednode = "*UNDO*" Then selectednode = "0"
 
                             If selectednode = "0" Then
-                                If ProfileNodeChild.Name.ToString <> Nothing Then mergedXmlDoc = mergedXmlDoc & "<" & ProfileNodeChild.Name.ToString & ">" & ProfileNodeChild.InnerText.ToString & "</" & ProfileNodeChild.Name.ToString & ">" & vbCrLf
+                                If ProfileNodeChild.Name.ToString <> Nothing Then mergedXmlDoc = mergedXmlDoc & "<" & ProfileNodeChild.Name.ToString & ">" & ProfileNodeChild.InnerText.Replace("&", "&amp;").ToString & "</" & ProfileNodeChild.Name.ToString & ">" & vbCrLf
                             Else
                                 ' Identical values need no decision, so no prompt is shown.
                                 If selectednode.ToString = twInnerText Then

@@ -66,7 +66,8 @@ Public Class LocationScreenTests
     <Fact>
     Public Sub AProfileSavedFromOneLocationIsAppliedToAnother()
         Dim host = HostDatabase.Lapsed()
-        host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableRdp>1</field></Table>', 2); CALL TW_SetDateValues('<Table><field name=EventTarget>twnDisableRdp</field></Table>', 2, 0);")
+        host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableRdp>1</field></Table>', 2); CALL TW_SetDateValues('<Table><field name=EventTarget>twnDisableRdp</field></Table>', 2, 0);
+            UPDATE plugin_tw_locationvalues SET twtLocalAdministratorAccountName = '0:Admin&Co' WHERE LocationId = 2; CALL TW_SetDateValues('<Table><field name=EventTarget>twtLocalAdministratorAccountName</field></Table>', 2, 0);")
         Dim office = OpenLocation(host, 2)
         Using f = ShowOnForm(office), answers = KeepAnswering("OK")
             Answer(Of Form)(Sub(box)
@@ -87,6 +88,7 @@ Public Class LocationScreenTests
             Find(Of Button)(branch, "btnApplyProfile").PerformClick()
         End Using
         Assert.Equal("1", host.GetSQL("SELECT twnDisableRdp FROM plugin_tw_locationvalues WHERE LocationId = 3;"))
+        Assert.Equal("0:Admin&Co", host.GetSQL("SELECT twtLocalAdministratorAccountName FROM plugin_tw_locationvalues WHERE LocationId = 3;"))
     End Sub
 
     <Fact>
