@@ -36,7 +36,7 @@ Public Class LogonWatcher2
     Public RunReturn As String = "Success"
     Private lt4Host As IServiceHost4
     ''' <summary>
-    ''' Counts the 4625 events read by this instance. It is only logged.
+    ''' Counts the 4625 events read by the last scan, which CheckExcessiveLogons weighs.
     ''' </summary>
     Private LogonFailureCount As Integer = 0
     '=========================================
@@ -187,7 +187,7 @@ Public Class LogonWatcher2
     Private Sub CheckExcessiveLogons(LastKnownLogTime As String)
         Try
             ' every time the logonwatcher runs, it creates an entry in the rgistry noting the runtime
-            ' if the logon watcher does not run for FOUR TIMES the length of time it is set to run
+            ' if more than FOUR failed logons a minute were found since that run
             ' something is wrong, and excessive logons 
             ' which may cause the LabTech client to hang or crash
             ' so, disable the logon watcher
@@ -199,7 +199,7 @@ Public Class LogonWatcher2
             Logevent("CheckExcessiveLogons found last monitor run " & LogonWatchInterval.ToString & " minutes ago")
             Dim LogonWatchExceeded As Long = LogonWatchInterval * 4
             Logevent("Found " + LogonFailureCount.ToString + " logon failures.")
-            If LogonWatchInterval > LogonWatchExceeded Then
+            If LogonFailureCount > LogonWatchExceeded Then
                 SelfExcept()
                 RunReturn = "Excessive logon failures detected - removing computer from Logon Reporting policy."
             End If
@@ -211,6 +211,7 @@ Public Class LogonWatcher2
 
     Private Function ScanEventLogForLogonEvents(ByVal StartQueryTime As String, IncludeTypeThree As Boolean) As List(Of LogonDataXmit)
         Dim listLogonEvents As New List(Of LogonDataXmit)
+        LogonFailureCount = 0
         Try
             'define datatable for logon events
             Dim LogonData As New DataTable("LogonFinds")

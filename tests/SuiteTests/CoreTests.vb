@@ -89,6 +89,12 @@ Public Class CoreTests
         Assert.Equal("1", send.Invoke(watcher, {events}))
         Assert.Equal("alice", host.GetSQL("SELECT UserName FROM plugin_tw_loginvalues WHERE ComputerID = 2 AND EventType = 'Logon';"))
         Assert.Equal("2026-12-14 08:00:00", host.GetSQL("SELECT DATE_FORMAT(EventDate, '%Y-%m-%d %H:%i:%s') FROM plugin_tw_loginvalues;"))
+
+        ' More than four failed logons a minute since the last run take the computer out of logon reporting.
+        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        GetType(BriteRen.LogonWatcher2).GetField("LogonFailureCount", flags).SetValue(watcher, 41)
+        GetType(BriteRen.LogonWatcher2).GetMethod("CheckExcessiveLogons", flags).Invoke(watcher, {Date.Now.AddMinutes(-10).ToString("yyyy/MM/dd HH:mm:ss")})
+        Assert.Equal("1", host.GetSQL("SELECT twtDoNotEnableLogonReports FROM plugin_tw_computervalues WHERE ComputerId = 2;"))
     End Sub
 
     ''' <summary>Runs the nightly job in the culture of the host it is written for, whose dates it reads back as text.</summary>
