@@ -232,9 +232,9 @@ Public Class USBWall
                 Next
 
 
-                Log("GetDriveLetterFromDisk returning: " & strDriveLetter.Trim(","))
+                Log("GetDriveLetterFromDisk returning: " & strDriveLetter)
 
-                GetDriveLetterFromDisk = strDriveLetter.Trim(",")
+                GetDriveLetterFromDisk = strDriveLetter
 
             Else
 
