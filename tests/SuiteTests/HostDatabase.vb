@@ -38,6 +38,14 @@ Public Class HostDatabase
         Return host
     End Function
 
+    ''' <summary>TWCallBackProc answers the host's callback endpoint, with the transfer key that the nightly job's rekey makes.</summary>
+    Public Shared Sub ServeCallbacks(host As HostServices)
+        Dim processor As New QuasaLin.CallbackProcessor.TWCallBackProc
+        processor.Initialize(host)
+        host.Plugins.Instances.Add(processor)
+        QuasaLin.SvrOps.Rekey(host)
+    End Sub
+
     ''' <summary>Installed, with a licence key whose last answer is older than the grace period: the product runs as "free".</summary>
     Public Shared Function Lapsed() As HostServices
         Dim host = Installed()

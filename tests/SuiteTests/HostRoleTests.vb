@@ -5,10 +5,7 @@ Public Class HostRoleTests
     <Fact>
     Public Sub ACallbackCommandReachesTWCallBackProcAndChangesTheDatabase()
         Dim host = HostDatabase.Installed()
-        Dim processor As New CallbackProcessor.TWCallBackProc
-        processor.Initialize(host)
-        host.Plugins.Instances.Add(processor)
-        SvrOps.Rekey(host)
+        HostDatabase.ServeCallbacks(host)
         Using server As New HostWebServer(host, "https://+:443/")
             server.Start()
             Globals.HostServerAddress = host.GetSQL("SELECT RedirHostName FROM config;")

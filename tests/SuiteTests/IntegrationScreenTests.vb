@@ -50,10 +50,7 @@ Public Class IntegrationScreenTests
     Public Sub BackupThenRestoreRunOnTheServer()
         Dim host = HostDatabase.Installed()
         host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableRdp>1</field></Table>', 2);")
-        Dim processor As New CallbackProcessor.TWCallBackProc
-        processor.Initialize(host)
-        host.Plugins.Instances.Add(processor)
-        SvrOps.Rekey(host)
+        HostDatabase.ServeCallbacks(host)
         Dim screen = OpenSystemTab(host)
         Using server As New HostWebServer(host, "https://+:443/"), f = ShowOnForm(screen), answers = KeepAnswering("OK"), yes = KeepAnswering("Yes")
             ClickLink(Find(Of LinkLabel)(screen, "LinkUtilities"))

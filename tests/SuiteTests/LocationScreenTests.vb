@@ -95,10 +95,7 @@ Public Class LocationScreenTests
     Public Sub ATemporaryExceptionLiftsThePolicyAndSetsItsOwnValueBackWhenItEnds()
         Dim host = HostDatabase.Lapsed()
         host.SetSQL("CALL TW_SetLocationValues('<Table><field name=twnDisableRdp>1</field></Table>', 2); CALL TW_SetDateValues('<Table><field name=EventTarget>twnDisableRdp</field></Table>', 2, 0);")
-        Dim processor As New CallbackProcessor.TWCallBackProc
-        processor.Initialize(host)
-        host.Plugins.Instances.Add(processor)
-        SvrOps.Rekey(host)
+        HostDatabase.ServeCallbacks(host)
         Dim screen = OpenLocation(host, 2)
         Using server As New RmmHost.HostWebServer(host, "https://+:443/"), f = ShowOnForm(screen), answers = KeepAnswering("OK")
             server.Start()
